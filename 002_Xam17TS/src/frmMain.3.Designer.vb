@@ -1,0 +1,70 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnSakuinHe As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinHu As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinHi As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinHa As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinNo As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinNe As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinNu As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinNi As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinNa As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinTo As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinTe As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinTu As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinTi As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinTa As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinSo As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinSe As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinSu As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinSi As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinSa As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinKo As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinKe As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinKu As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinKi As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinKa As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinO As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinE As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinU As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinI As System.Windows.Forms.Button
+    Friend WithEvents btnSakuinA As System.Windows.Forms.Button
+    Friend WithEvents modeNewKatei As System.Windows.Forms.TabPage
+    Friend WithEvents ToolTipBunrui As System.Windows.Forms.ToolTip
+    Friend WithEvents lboxJKNewMondai As System.Windows.Forms.ListBox
+    Friend WithEvents lblNewMondaiNaiyouTips As System.Windows.Forms.Label
+    Friend WithEvents lblJKNewMondaiNaiyouNot As System.Windows.Forms.Label
+    Friend WithEvents chkJKNewMondaiNaiyouNot As System.Windows.Forms.CheckBox
+    Friend WithEvents btnJKNewMondaiNaiyoExec As System.Windows.Forms.Button
+    Friend WithEvents gboxKamoku As System.Windows.Forms.GroupBox
+    Friend WithEvents rdoJKKamoku7 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoJKKamoku5 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoJKKamoku4 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoJKKamoku2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoJKKamoku1 As System.Windows.Forms.RadioButton
+    Friend WithEvents TabCtrBunrui As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage14 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage15 As System.Windows.Forms.TabPage
+    Friend WithEvents txtBunruiO4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO8 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO7 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiO5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN8 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN7 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtBunruiN5 As System.Windows.Forms.TextBox
+    Friend WithEvents rdoJKKamoku6 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoJKKamoku3 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtSourceText As System.Windows.Forms.TextBox 'テキストボックス　フォームから引き継ぎ表示用テキストボックス
+    Friend WithEvents lblSourceText As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,62 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnMondai As System.Windows.Forms.Button
+    Friend WithEvents btnKaitou As System.Windows.Forms.Button
+    Friend WithEvents imgShowMondai As System.Windows.Forms.ImageList
+    Friend WithEvents imgShowKaitou As System.Windows.Forms.ImageList
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents conMenuResult_Mondai As System.Windows.Forms.MenuItem
+    Friend WithEvents conMenuResult_Kaitou As System.Windows.Forms.MenuItem
+
+    Friend WithEvents chkJKNendo2014 As System.Windows.Forms.CheckBox
+    Friend WithEvents MenuTCaclssdr As System.Windows.Forms.MenuItem
+    Friend WithEvents chkJKNendo2015 As System.Windows.Forms.CheckBox
+    Friend WithEvents lboxJKDaigaku50 As System.Windows.Forms.ListBox
+    Friend WithEvents pnlDaigaku50 As System.Windows.Forms.Panel
+    Friend WithEvents btnDaigakuWn As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuWo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuWa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuRo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuRe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuRu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuRi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuRa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuYo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuYu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuYa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuMo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuMe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuMu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuMi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuMa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuHo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuHe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuHu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuHi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuHa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuNo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuNe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuNu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuNi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuNa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuTo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuTe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuTu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuTi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuTa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuSo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuSe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuSu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuSi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuSa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuKo As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuKe As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuKu As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuKi As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuKa As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuO As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuE As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuU As System.Windows.Forms.Button
+    Friend WithEvents btnDaigakuI As System.Windows.Forms.Button
+End Class

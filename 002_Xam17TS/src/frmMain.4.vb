@@ -1,0 +1,9 @@
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows フォーム デザイナで生成されたコード "
+
+
+#End Region
+
+End Class
