@@ -15,11 +15,8 @@ Partial Public Class frmWebUpdate
     Private Const pv_clNendo As Integer = 2017 '年度　2018.08.15
     Private Const pv_csDT_WebUpdate As String = "WebUpdate"
     '----エラーメッセージ
-    Public Const MSG_ERRUPDATEWEBSITE As String = "Webアップデート用のサーバーにアクセスできませんでした"
 
     '----MsgBoxのタイトル用
-    Private Const pv_csMsg_01 As String = "Xamのメニュー以外のプログラムをすべて終了してください。"
-    Private Const pv_csMsg_03 As String = "ユーザー登録が済んでいませんので、アップデートできません。"
 
     Private Sub frmWebUpdate_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Dim s() As String = Environment.GetCommandLineArgs

@@ -13,7 +13,6 @@ Partial Public Class frmWebUpdate
 
 	'更新用のファイル
 	Private Const pv_csWebUpdateFileName As String = "WebUpdate_T.mdb"
-	Private Const pv_csURL_UpdMdb As String = "http://update.lanrilor.example/Xam####/Update/TestDoc_T/"
 	'WebUpdate_T.mdbの格納場所
 
 	'2010年4月編集箇所
@@ -27,7 +26,6 @@ Partial Public Class frmWebUpdate
 	Private Const pv_csDT_UpdateLog As String = "WebUpdateLog"
 
 	'定数
-	Public Const MSG_ERRUPDATEWEBSITE As String = "Webアップデート用のサーバーにアクセスできませんでした"
 
 	'WEB_UPDATE格納用変数
 

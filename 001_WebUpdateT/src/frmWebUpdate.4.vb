@@ -8,7 +8,6 @@ Imports System.Windows.Forms
 Partial Public Class frmWebUpdate
     Inherits System.Windows.Forms.Form
 
-    Const pv_csMsg_04 As String = "ダウンロードできるファイルがありません。"
 
     Private Sub SetFlg_ForUpdate()
         Dim i As Integer
