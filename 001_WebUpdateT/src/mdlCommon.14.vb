@@ -31,7 +31,7 @@ Partial Module mdlCommon
     ''' </summary>
     Public Function IsAppendSeparator(ByVal sPath As String) As String
         If sPath.EndsWith("\") Or sPath.EndsWith("/") Then Return ""
-        Return "\"
+        Return IO.Path.DirectorySeparatorChar
     End Function
 
     ''' <summary>

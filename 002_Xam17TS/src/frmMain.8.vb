@@ -266,42 +266,42 @@ Partial Public Class frmMain
                     ' Picks the highest-numbered non-empty entry of sDataDir, from 17 down to 0.
                     ' pv_ciColumnDaimonID is 10, so the chain has no gap. sDataDir must hold at
                     ' least 18 entries, or the index fails and the Catch below reports it.
-                    If strctMySubject.sDataDir.Item(17) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(17)
-                    ElseIf strctMySubject.sDataDir.Item(16) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(16)
-                    ElseIf strctMySubject.sDataDir.Item(15) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(15)
-                    ElseIf strctMySubject.sDataDir.Item(14) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(14)
-                    ElseIf strctMySubject.sDataDir.Item(13) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(13)
-                    ElseIf strctMySubject.sDataDir.Item(12) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(12)
-                    ElseIf strctMySubject.sDataDir.Item(11) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(11)
-                    ElseIf strctMySubject.sDataDir.Item(pv_ciColumnDaimonID) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(pv_ciColumnDaimonID)
-                    ElseIf strctMySubject.sDataDir.Item(9) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(9)
-                    ElseIf strctMySubject.sDataDir.Item(8) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(8)
-                    ElseIf strctMySubject.sDataDir.Item(7) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(7)
-                    ElseIf strctMySubject.sDataDir.Item(6) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(6)
-                    ElseIf strctMySubject.sDataDir.Item(5) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(5)
-                    ElseIf strctMySubject.sDataDir.Item(4) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(4)
-                    ElseIf strctMySubject.sDataDir.Item(3) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(3)
-                    ElseIf strctMySubject.sDataDir.Item(2) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(2)
-                    ElseIf strctMySubject.sDataDir.Item(1) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(1)
-                    ElseIf strctMySubject.sDataDir.Item(0) <> "" Then
-                        sdir = strctMySubject.sDataDir.Item(0)
+                    If strctMySubject.sDataDir(17) <> "" Then
+                        sdir = strctMySubject.sDataDir(17)
+                    ElseIf strctMySubject.sDataDir(16) <> "" Then
+                        sdir = strctMySubject.sDataDir(16)
+                    ElseIf strctMySubject.sDataDir(15) <> "" Then
+                        sdir = strctMySubject.sDataDir(15)
+                    ElseIf strctMySubject.sDataDir(14) <> "" Then
+                        sdir = strctMySubject.sDataDir(14)
+                    ElseIf strctMySubject.sDataDir(13) <> "" Then
+                        sdir = strctMySubject.sDataDir(13)
+                    ElseIf strctMySubject.sDataDir(12) <> "" Then
+                        sdir = strctMySubject.sDataDir(12)
+                    ElseIf strctMySubject.sDataDir(11) <> "" Then
+                        sdir = strctMySubject.sDataDir(11)
+                    ElseIf strctMySubject.sDataDir(pv_ciColumnDaimonID) <> "" Then
+                        sdir = strctMySubject.sDataDir(pv_ciColumnDaimonID)
+                    ElseIf strctMySubject.sDataDir(9) <> "" Then
+                        sdir = strctMySubject.sDataDir(9)
+                    ElseIf strctMySubject.sDataDir(8) <> "" Then
+                        sdir = strctMySubject.sDataDir(8)
+                    ElseIf strctMySubject.sDataDir(7) <> "" Then
+                        sdir = strctMySubject.sDataDir(7)
+                    ElseIf strctMySubject.sDataDir(6) <> "" Then
+                        sdir = strctMySubject.sDataDir(6)
+                    ElseIf strctMySubject.sDataDir(5) <> "" Then
+                        sdir = strctMySubject.sDataDir(5)
+                    ElseIf strctMySubject.sDataDir(4) <> "" Then
+                        sdir = strctMySubject.sDataDir(4)
+                    ElseIf strctMySubject.sDataDir(3) <> "" Then
+                        sdir = strctMySubject.sDataDir(3)
+                    ElseIf strctMySubject.sDataDir(2) <> "" Then
+                        sdir = strctMySubject.sDataDir(2)
+                    ElseIf strctMySubject.sDataDir(1) <> "" Then
+                        sdir = strctMySubject.sDataDir(1)
+                    ElseIf strctMySubject.sDataDir(0) <> "" Then
+                        sdir = strctMySubject.sDataDir(0)
                     End If
 
                     .RestoreDirectory = True

@@ -1,0 +1,37 @@
+#!/bin/sh
+# Starts one of the two programs as a user would:  ./start.sh WebUpdateT [args]  |  ./start.sh Xam17TS [args]
+# Builds everything, lays out an install under $XAM_ROOT (default ~/xam2017) where none exists
+# yet (InstallDir, DatabaseDir, TempDir, SourceDir and the installed INFO\ProductVersion in HKLM,
+# empty databases made from the shipped schemas), copies the built programs and stand-ins into
+# InstallDir, and runs the program under Mono (under xvfb-run where there is no display).
+set -e
+here="$(cd "$(dirname "$0")" && pwd)"
+prog="$1"; shift || true
+case "$prog" in WebUpdateT) exe=WebUpdateT.exe ;; Xam17TS) exe=Xam17T_S.exe ;;
+  *) echo "usage: $0 WebUpdateT|Xam17TS [args]" >&2; exit 2 ;; esac
+root="${XAM_ROOT:-$HOME/xam2017}"
+inst="$root/Install"; db="$root/Database"
+
+[ -n "$SKIP_BUILD" ] || dotnet build "$here/Xam2017.sln" -nologo -v q >&2
+
+fresh=0; [ -d "$inst" ] || fresh=1
+mkdir -p "$inst" "$db/Update" "$root/Temp" "$root/Source"
+for d in 001_WebUpdateT/src 002_Xam17TS/src stubs/XamRegTool; do
+  [ -d "$here/$d/bin/Debug" ] && cp -r "$here/$d/bin/Debug/." "$inst/"
+done
+if [ $fresh = 1 ]; then
+  reg="$root/Temp/install.reg"
+  printf 'LANRILOR\\XAM2017\\Earth\r\n%s\r\n%s\r\n' \
+    InstallDir "$inst" DatabaseDir "$db" TempDir "$root/Temp" SourceDir "$root/Source" > "$reg"
+  printf 'LANRILOR\\XAM2017\\Earth\\INFO\r\nProductVersion\r\n1.0.0\r\n' >> "$reg"
+  mono "$inst/XamRegTool.exe" "$reg"; rm -f "$reg"
+fi
+for s in "$here"/001_WebUpdateT/db/UpdateLog_T.sql "$here"/002_Xam17TS/db/IndexTbl_T.sql "$here"/002_Xam17TS/db/IndexTbl_T_Master.sql; do
+  f="$db/$(basename "$s" .sql).mdb"
+  [ -f "$s" ] && [ ! -f "$f" ] && sqlite3 "$f" < "$s"
+done
+
+export MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd"
+cd "$inst"
+if [ -n "$DISPLAY" ]; then exec mono "$exe" "$@"; fi
+exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$exe" "$@"
