@@ -26,6 +26,11 @@ if [ $fresh = 1 ]; then
   printf 'LANRILOR\\XAM2017\\Earth\\INFO\r\nProductVersion\r\n1.0.0\r\n' >> "$reg"
   mono "$inst/XamRegTool.exe" "$reg"; rm -f "$reg"
 fi
+if [ -n "$XAM_PROXY" ]; then   # host:port of the update server stand-in, set as the programs' proxy
+  reg="$root/Temp/proxy.reg"
+  printf 'LANRILOR\\XAM2017\r\n%s\r\n%s\r\n' UseProxy true ProxyURL "${XAM_PROXY%:*}" ProxyPort "${XAM_PROXY##*:}" > "$reg"
+  mono "$inst/XamRegTool.exe" "$reg"; rm -f "$reg"
+fi
 for s in "$here"/001_WebUpdateT/db/UpdateLog_T.sql "$here"/002_Xam17TS/db/IndexTbl_T.sql "$here"/002_Xam17TS/db/IndexTbl_T_Master.sql; do
   f="$db/$(basename "$s" .sql).mdb"
   [ -f "$s" ] && [ ! -f "$f" ] && sqlite3 "$f" < "$s"

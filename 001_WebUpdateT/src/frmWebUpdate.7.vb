@@ -390,6 +390,8 @@ Partial Public Class frmWebUpdate
     ''' </summary>
     Private Sub RequestSkipON()
         ' Removes the wait cursor on the progress window. DoEvents lets the change show at once.
+        ' The refresh after a download runs with no progress window.
+        If pv_frmSplash Is Nothing Then Exit Sub
         With DirectCast(pv_frmSplash, frmSplashScreen)
             .UseWaitCursor = False
             Application.DoEvents()
@@ -401,6 +403,7 @@ Partial Public Class frmWebUpdate
     ''' </summary>
     Private Sub RequestSkipOFF()
         ' Puts the wait cursor back on the progress window and repaints it at once.
+        If pv_frmSplash Is Nothing Then Exit Sub
         With DirectCast(pv_frmSplash, frmSplashScreen)
             .UseWaitCursor = True
             Application.DoEvents()
