@@ -47,9 +47,9 @@ Namespace RichTextBoxExLib
             Dim iStart As Integer = Me.SelectionStart
             Dim iLength As Integer = Me.SelectionLength
             Mark(0, Me.TextLength, Me.BackColor)
-            For Each m As Match In Regex.Matches(pv_sKeyword, """([^""]+)""|(\S+)")
+            For Each m As Match In Regex.Matches(If(bShow, pv_sKeyword, ""), """([^""]+)""|(\S+)")
                 Dim sWord As String = m.Groups(1).Value & m.Groups(2).Value
-                If Not bShow Or sWord.StartsWith("-") Or sWord.ToUpper = "AND" Or sWord.ToUpper = "OR" Then Continue For
+                If sWord.StartsWith("-") Or sWord.ToUpper = "AND" Or sWord.ToUpper = "OR" Then Continue For
                 Dim i As Integer = Me.Text.IndexOf(sWord, StringComparison.CurrentCultureIgnoreCase)
                 Do While 0 <= i
                     Mark(i, sWord.Length, Color.Yellow)

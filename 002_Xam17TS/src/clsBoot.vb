@@ -14,6 +14,7 @@ Public Class clsBoot
         Dim objOSVersion As OperatingSystem = Environment.OSVersion
         Dim objMutex As New System.Threading.Mutex(False, "Global\Xam2017T")
         Dim objMain As frmMain
+        Dim bOwned As Boolean
 
         '======================================================
         '       OSの種類を判定（NT系のみ。その他は OTHER）
@@ -31,7 +32,7 @@ Public Class clsBoot
             End Select
         End If
 
-        objMutex.WaitOne(0, False)
+        bOwned = objMutex.WaitOne(0, False)
 
         '教科（地学）とレジストリの設定
         Set_SubjectCode()
@@ -41,7 +42,7 @@ Public Class clsBoot
         objMain.Tag = Command()
         System.Windows.Forms.Application.Run(objMain)
 
-        objMutex.ReleaseMutex()
+        If bOwned Then objMutex.ReleaseMutex()
         objMutex.Close()
 
     End Sub

@@ -145,6 +145,27 @@ Partial Public Class frmMain
         ' True only after the file exists and, unless only checking, has been opened.
         DispWpFile_A = True
     End Function
+
+    ''' -------------------------------------------------------------------------------
+    ''' <summary>
+    '''     Word ﾌｧｲﾙを開く（2004年度以降の小問）：共有番号の問題ﾌｧｲﾙがあればそれを、
+    '''     なければ問題番号のﾌｧｲﾙを開く </summary>
+    ''' <param name="sCommonNo">
+    '''     共有番号</param>
+    ''' -------------------------------------------------------------------------------
+    Private Function DispWpFile_A2004(ByVal sDaimonNo As String, _
+                                      ByVal iYear As Integer, _
+                                      ByVal bJumpAns As Boolean, _
+                                      ByVal sCommonNo As String) As Boolean
+        Dim sFileNo As String = ""
+        Dim iDaimonID As Integer
+
+        If sCommonNo <> "" AndAlso GetFileNo(sCommonNo, sFileNo, iDaimonID) = "" AndAlso _
+            DispWpFile_A(sCommonNo, GetYearByFileName(sFileNo), True, bJumpAns) Then
+            Return DispWpFile_A(sCommonNo, GetYearByFileName(sFileNo), False, bJumpAns)
+        End If
+        Return DispWpFile_A(sDaimonNo, iYear, False, bJumpAns)
+    End Function
 #End Region
 #End Region
 

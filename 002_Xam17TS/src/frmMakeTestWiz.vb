@@ -528,6 +528,16 @@ Public Class frmMakeTestWiz
         End If
     End Sub
 
+    ''' <summary>
+    ''' Added in New. Selects the item under the pointer and keeps the point of a left press over an
+    ''' item for the drag in MouseMove (Point.Empty otherwise).
+    ''' </summary>
+    Private Sub lboxSelectFormat_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        Dim idx As Integer = lboxSelectFormat.IndexFromPoint(e.X, e.Y)
+        If 0 <= idx Then lboxSelectFormat.SelectedIndex = idx
+        mouseDownPoint = If(e.Button = MouseButtons.Left And 0 <= idx, New Point(e.X, e.Y), Point.Empty)
+    End Sub
+
     Private Sub lboxSelectFormat_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lboxSelectFormat.MouseUp
         Console.WriteLine("lboxSelectFormat.MouseUp")
 

@@ -17,6 +17,16 @@ Partial Public Class frmOption
 
 #Region " ドラッグ&ドロップ対応 "
 
+    ''' <summary>
+    ''' Selects the item under the pointer, so the context menu acts on it, and keeps the point of a
+    ''' left press over an item for the drag in MouseMove (Point.Empty otherwise).
+    ''' </summary>
+    Private Sub lboxSelectFormat_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lboxSelectFormat.MouseDown
+        Dim idx As Integer = lboxSelectFormat.IndexFromPoint(e.X, e.Y)
+        If 0 <= idx Then lboxSelectFormat.SelectedIndex = idx
+        mouseDownPoint = If(e.Button = MouseButtons.Left And 0 <= idx, New Point(e.X, e.Y), Point.Empty)
+    End Sub
+
 	''' <summary>
 	''' Shows the hovered item's full name as a tooltip, and starts a file drag once the pointer has
 	''' moved far enough from where the button was pressed.
