@@ -2,7 +2,7 @@
 # Starts one of the two programs as a user would:  ./start.sh WebUpdateT [args]  |  ./start.sh Xam17TS [args]
 # Builds everything, lays out an install under $XAM_ROOT (default ~/xam2017) where none exists
 # yet (InstallDir, DatabaseDir, TempDir, SourceDir and the installed INFO\ProductVersion in HKLM,
-# empty databases made from the shipped schemas), copies the built programs and stand-ins into
+# empty databases made from the shipped schemas, the test templates in TempDir), copies the built programs and stand-ins into
 # InstallDir, and runs the program under Mono (under xvfb-run where there is no display).
 set -e
 here="$(cd "$(dirname "$0")" && pwd)"
@@ -25,6 +25,7 @@ if [ $fresh = 1 ]; then
     InstallDir "$inst" DatabaseDir "$db" TempDir "$root/Temp" SourceDir "$root/Source" > "$reg"
   printf 'LANRILOR\\XAM2017\\Earth\\INFO\r\nProductVersion\r\n1.0.0\r\n' >> "$reg"
   mono "$inst/XamRegTool.exe" "$reg"; rm -f "$reg"
+  cp -R "$here/002_Xam17TS/templates/." "$root/Temp/"
 fi
 if [ -n "$XAM_PROXY" ]; then   # host:port of the update server stand-in, set as the programs' proxy
   reg="$root/Temp/proxy.reg"
