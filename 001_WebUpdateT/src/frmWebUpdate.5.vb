@@ -824,7 +824,7 @@ Skip2:
                 End If
 
                 If OrgIrows2 = 0 Then
-                    sSQLString = "INSERT INTO " & sKind & "BunruiIndex VALUES(?,?,?,?,?,?)"
+                    sSQLString = "INSERT INTO " & sKind & "BunruiIndex (BunruiCode,Lebel,DaiBunruiCode,ChuBunruiCode,BunruiName,BunruiName2) VALUES(?,?,?,?,?,?)"
                     IsMdbcmmd = New OleDbCommand(sSQLString, IstCnn)
                     IsMdbcmmd.Parameters.AddWithValue("@BunruiCode", Istrw.Item(0))
                     IsMdbcmmd.Parameters.AddWithValue("@Lebel", Istrw.Item(1))
