@@ -97,7 +97,7 @@ Partial Public Class frmWebUpdate
 
             For Each sOrgFileName In System.IO.Directory.GetFiles(pv_sWorkDir, "*.*")
 
-                iStartPos = sOrgFileName.LastIndexOf("\")
+                iStartPos = sOrgFileName.LastIndexOfAny("\/".ToCharArray())
                 iLength = Len(sOrgFileName)
                 sFileName = sOrgFileName.Substring(iStartPos + 1, iLength - iStartPos - 1)
 
