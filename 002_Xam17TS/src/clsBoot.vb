@@ -4,8 +4,9 @@ Option Explicit On
 Public Class clsBoot
 
     ''' <summary>
-    ''' The start of Xam17T_S: sets the platform, reads the subject's settings, passes the command
-    ''' line to frmMain (its Tag, where "noupdate" skips the automatic web update) and runs it.
+    ''' The start of Xam17T_S: sets the platform, reads the subject's settings and the user's
+    ''' Windows level, passes the command line to frmMain (its Tag, where "noupdate" skips the
+    ''' automatic web update) and runs it.
     ''' Holds the mutex Global\Xam2017T until frmMain closes; WebUpdateT waits on it.
     ''' </summary>
     <STAThread()> _
@@ -34,8 +35,9 @@ Public Class clsBoot
 
         bOwned = objMutex.WaitOne(0, False)
 
-        '教科（地学）とレジストリの設定
+        '教科（地学）とレジストリの設定、Windows の管理者かどうか（frmMain_Load が読む）
         Set_SubjectCode()
+        strctMySubject.sUserLevelWindows = CStr(IIf(IsAdministratorsMember(), "admin", "normal"))
 
         Application.EnableVisualStyles()
         objMain = New frmMain

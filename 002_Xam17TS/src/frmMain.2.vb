@@ -6,6 +6,12 @@ Partial Public Class frmMain
     Public Sub New()
         MyBase.New()
 
+        ' Shown while the main form is built. Load closes it before its first dialog and once
+        ' the main form shows.
+        pv_frmStartUp.Label1.Text = "Xam2017を起動しています。しばらくお待ちください。"
+        pv_frmStartUp.Show()
+        pv_frmStartUp.Refresh()
+
         'この呼び出しは Windows フォーム デザイナで必要です。
         InitializeComponent()
 
@@ -34,7 +40,7 @@ Partial Public Class frmMain
 #End Region
 
     ''' <summary>
-    ''' Created as soon as frmMain is constructed, even if it is never shown.
+    ''' Created as soon as frmMain is constructed; New shows it.
     ''' </summary>
     Private pv_frmStartUp As New frmStartUp
 

@@ -436,6 +436,11 @@ Partial Public Class frmMain
             End If
 
             Me.Visible = True
+            ' Windows raises Activated inside the line above, so its first-time work (initial
+            ' setup, startup form, web update) runs before Load goes on; Mono raises it later or,
+            ' with no window manager, never. Raising it here keeps that order (a later call only
+            ' sets the year check boxes).
+            OnActivated(EventArgs.Empty)
             If (pv_frmStartUp Is Nothing) = False Then
                 pv_frmStartUp.Close()
                 pv_frmStartUp = Nothing
@@ -519,6 +524,8 @@ Partial Public Class frmMain
                 End If
                 CopyMDB_UpdateLog(100, True)
                 CopyMDB_MasterToUser(True)
+                ' Load closes the startup form before its dialogs (no data, no DVD): make it anew.
+                If pv_frmStartUp Is Nothing Then pv_frmStartUp = New frmStartUp
                 pv_frmStartUp.Show()
                 System.Windows.Forms.Application.DoEvents()
                 ' The value is filled in only when it is unset.
