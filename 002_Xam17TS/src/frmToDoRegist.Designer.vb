@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmToDoRegist
     Inherits System.Windows.Forms.Form
 
