@@ -36,8 +36,8 @@ Namespace RichTextBoxExLib
         End Property
 
         ''' <summary>
-        ''' Marks with a yellow background every place in the text where a word of Keyword stands,
-        ''' letter case aside.
+        ''' Marks in red on yellow every place in the text where a word of Keyword stands, letter
+        ''' case aside (Mono draws the text colour only).
         ''' </summary>
         Public Sub ShowKeyword()
             MarkWords(True)
@@ -46,22 +46,23 @@ Namespace RichTextBoxExLib
         Private Sub MarkWords(ByVal bShow As Boolean)
             Dim iStart As Integer = Me.SelectionStart
             Dim iLength As Integer = Me.SelectionLength
-            Mark(0, Me.TextLength, Me.BackColor)
+            Mark(0, Me.TextLength, False)
             For Each m As Match In Regex.Matches(If(bShow, pv_sKeyword, ""), """([^""]+)""|(\S+)")
                 Dim sWord As String = m.Groups(1).Value & m.Groups(2).Value
                 If sWord.StartsWith("-") Or sWord.ToUpper = "AND" Or sWord.ToUpper = "OR" Then Continue For
                 Dim i As Integer = Me.Text.IndexOf(sWord, StringComparison.CurrentCultureIgnoreCase)
                 Do While 0 <= i
-                    Mark(i, sWord.Length, Color.Yellow)
+                    Mark(i, sWord.Length, True)
                     i = Me.Text.IndexOf(sWord, i + sWord.Length, StringComparison.CurrentCultureIgnoreCase)
                 Loop
             Next
             Me.Select(iStart, iLength)
         End Sub
 
-        Private Sub Mark(ByVal iStart As Integer, ByVal iLength As Integer, ByVal objColor As Color)
+        Private Sub Mark(ByVal iStart As Integer, ByVal iLength As Integer, ByVal bMark As Boolean)
             Me.Select(iStart, iLength)
-            Me.SelectionBackColor = objColor
+            Me.SelectionColor = If(bMark, Color.Red, Me.ForeColor)
+            Me.SelectionBackColor = If(bMark, Color.Yellow, Me.BackColor)
         End Sub
 
     End Class
