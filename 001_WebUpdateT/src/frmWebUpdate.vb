@@ -301,6 +301,8 @@ Partial Public Class frmWebUpdate
 
 					'ファイル セキュリティー設定を適用
 					IO.File.SetAccessControl(sResumeFile, fs_secure)
+				Catch ex As PlatformNotSupportedException
+					' File ACLs exist only on Windows; elsewhere the flag file keeps its default rights.
 				Finally
 					If fs IsNot Nothing Then fs.Close()
 				End Try

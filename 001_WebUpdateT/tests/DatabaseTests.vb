@@ -9,7 +9,7 @@ Imports WebUpdateT
 Public Class DatabaseTests
 
     ' A new database from a schema of the repository (path from the project folder), plus rows.
-    Private Shared Function NewDb(ByVal schema As String, Optional ByVal rows As String = "") As String
+    Friend Shared Function NewDb(ByVal schema As String, Optional ByVal rows As String = "") As String
         Dim sPath As String = IO.Path.GetTempFileName()
         IO.File.Delete(sPath)
         Dim sSchema As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../..", schema)
@@ -18,7 +18,7 @@ Public Class DatabaseTests
     End Function
 
     ' Runs SQL through the stand-in (its types are the program's own, hence late bound).
-    Private Shared Function Fill(ByVal sDb As String, ByVal sql As String) As DataTable
+    Friend Shared Function Fill(ByVal sDb As String, ByVal sql As String) As DataTable
         Dim asm As Assembly = GetType(frmWebUpdate).Assembly
         Dim cn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"))
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDb & ";Persist Security Info=False"

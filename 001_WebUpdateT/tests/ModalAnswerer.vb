@@ -12,6 +12,7 @@ Public Class ModalAnswerer
 
     Private WithEvents tmr As New Timer With {.Interval = 50}
     Private ReadOnly answers As New Queue(Of Object)
+    Private ReadOnly answered As New HashSet(Of Form)
     Public ReadOnly Shown As New List(Of String)
 
     Public Sub New(ParamArray answerList() As Object)
@@ -23,7 +24,7 @@ Public Class ModalAnswerer
 
     Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.Modal AndAlso f.Visible AndAlso Not f.Disposing Then
+            If f.Modal AndAlso f.Visible AndAlso answered.Add(f) Then
                 Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Shown.Add(If(text Is Nothing, f.GetType().Name, CStr(text.GetValue(f))))
                 Dim answer As Object = If(answers.Count > 0, answers.Dequeue(), DialogResult.OK)
