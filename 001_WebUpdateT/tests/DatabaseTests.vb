@@ -8,25 +8,6 @@ Imports WebUpdateT
 ' The program's Jet SQL on SQLite files made from the shipped schemas, through the OleDb stand-in.
 Public Class DatabaseTests
 
-    ' A new database from a schema of the repository (path from the project folder), plus rows.
-    Friend Shared Function NewDb(ByVal schema As String, Optional ByVal rows As String = "") As String
-        Dim sPath As String = IO.Path.GetTempFileName()
-        IO.File.Delete(sPath)
-        Dim sSchema As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../..", schema)
-        Process.Start(New ProcessStartInfo("sqlite3", """" & sPath & """ "".read " & sSchema & """ """ & rows & """") With {.UseShellExecute = False}).WaitForExit()
-        Return sPath
-    End Function
-
-    ' Runs SQL through the stand-in (its types are the program's own, hence late bound).
-    Friend Shared Function Fill(ByVal sDb As String, ByVal sql As String) As DataTable
-        Dim asm As Assembly = GetType(frmWebUpdate).Assembly
-        Dim cn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"))
-        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDb & ";Persist Security Info=False"
-        Dim ds As New DataSet
-        Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), sql, cn).Fill(ds, "t")
-        Return ds.Tables("t")
-    End Function
-
     Private Shared Function CallForm(ByVal f As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return GetType(frmWebUpdate).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
     End Function

@@ -23,8 +23,8 @@ Public Class WebUpdateJobsTests
         IO.Directory.CreateDirectory(IO.Path.Combine(sData, "TXT/T000"))
         IO.Directory.CreateDirectory(sSrv)
         IO.File.WriteAllText(IO.Path.Combine(sData, "TXT/T000/0001T0001.txt"), "")
-        IO.File.Move(DatabaseTests.NewDb("db/UpdateLog_T.sql", "INSERT INTO WebUpdateLog VALUES (2017,1,'2017-05-01 00:00:00','ABCDT100001.txt','2017-05-02 00:00:00','old',1,1,0)"), IO.Path.Combine(sRoot, "db/UpdateLog_T.mdb"))
-        IO.File.Move(DatabaseTests.NewDb("db/WebUpdate_T.sql", "INSERT INTO WebUpdate VALUES " & _
+        IO.File.Move(NewDb("db/UpdateLog_T.sql", "INSERT INTO WebUpdateLog VALUES (2017,1,'2017-05-01 00:00:00','ABCDT100001.txt','2017-05-02 00:00:00','old',1,1,0)"), IO.Path.Combine(sRoot, "db/UpdateLog_T.mdb"))
+        IO.File.Move(NewDb("db/WebUpdate_T.sql", "INSERT INTO WebUpdate VALUES " & _
             "(1,'2017-05-01 00:00:00',2017,'" & URL & "','ABCDT100001.txt','logged',1,1,0)," & _
             "(2,'2017-06-01 00:00:00',2017,'" & URL & "','ABCDT100002.txt','new text http://x.example/a',2,1,0)," & _
             "(3,'2017-06-02 00:00:00',2017,'" & URL & "','ABCDT100003.pdf','new pdf',3,1,0)"), IO.Path.Combine(sSrv, "WebUpdate_T.mdb"))
@@ -69,7 +69,7 @@ Public Class WebUpdateJobsTests
     End Function
 
     Private Function Log(ByVal sql As String) As DataTable
-        Return DatabaseTests.Fill(IO.Path.Combine(sRoot, "db/UpdateLog_T.mdb"), sql)
+        Return Fill(IO.Path.Combine(sRoot, "db/UpdateLog_T.mdb"), sql)
     End Function
 
     <Fact>
