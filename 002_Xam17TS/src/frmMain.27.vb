@@ -126,9 +126,14 @@ Private Function OpenDocFile_sub(ByVal sDaimonNo As String, ByVal iYear As Integ
 
     If bExistCheck Then
         Dim fi As New System.IO.FileInfo(sFileDir)
+        Dim fs As System.Security.AccessControl.FileSecurity
         ' An exception here is outside the Try below, so it reaches OpenDocFile's handler and its
-        ' message box.
-        Dim fs As System.Security.AccessControl.FileSecurity = fi.GetAccessControl()
+        ' message box. File ACLs exist only on Windows; elsewhere the read-only attribute decides.
+        Try
+            fs = fi.GetAccessControl()
+        Catch ex As PlatformNotSupportedException
+            Return (System.IO.File.GetAttributes(sFileDir) And System.IO.FileAttributes.ReadOnly) <> System.IO.FileAttributes.ReadOnly
+        End Try
 
         Dim fdtmp As System.Security.AccessControl.FileSystemAccessRule
         Dim atrtmp As System.IO.FileAttributes
