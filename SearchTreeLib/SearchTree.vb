@@ -10,6 +10,12 @@ Namespace SearchTreeLib
     Public Class SearchTree
         Inherits System.Windows.Forms.DataGrid
 
+        ' The trail is clicked, never edited: it takes no focus (Mono's DataGrid starts editing a
+        ' cell on focus, which throws when there is no row).
+        Public Sub New()
+            SetStyle(System.Windows.Forms.ControlStyles.Selectable, False)
+        End Sub
+
         ''' <summary>
         ''' Whether the grid's horizontal scroll bar is showing.
         ''' </summary>

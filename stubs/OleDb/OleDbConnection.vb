@@ -38,11 +38,13 @@ Namespace Global.System.Data.OleDb
             End Set
         End Property
 
-        ' The SQLite connection, made on first use; a missing file is an error, as with Jet.
+        ' The SQLite connection, made on first use; a missing file is an error, as with Jet, and no
+        ' file at all (Data Source empty, with a database password) fails as Jet does.
         Friend ReadOnly Property Db() As SqliteConnection
             Get
                 If _db Is Nothing Then
                     Dim m As Match = Regex.Match(_connectionString, "Data Source\s*=\s*([^;]*)", RegexOptions.IgnoreCase)
+                    If m.Groups(1).Value.Trim() = "" Then Throw New InvalidOperationException("No error message available, result code: DB_SEC_E_AUTH_FAILED(0x80040E4D).")
                     _db = New SqliteConnection("Data Source=" & m.Groups(1).Value.Trim().Replace("\"c, "/"c) & ";FailIfMissing=True")
                 End If
                 Return _db
