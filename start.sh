@@ -37,7 +37,8 @@ for s in "$here"/001_WebUpdateT/db/UpdateLog_T.sql "$here"/002_Xam17TS/db/IndexT
   [ -f "$s" ] && [ ! -f "$f" ] && sqlite3 "$f" < "$s"
 done
 
-export MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd"
+# The programs are made for a Japanese system: its culture gives their date and number formats.
+export MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd" LANG=ja_JP.UTF-8
 cd "$inst"
 if [ -n "$DISPLAY" ]; then exec mono "$exe" "$@"; fi
 exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$exe" "$@"
