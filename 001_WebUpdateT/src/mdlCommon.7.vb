@@ -71,6 +71,17 @@ Partial Module mdlCommon
                         .Close()
 
                     End With
+
+                    ' Mono keeps each registry key it has read in memory, where Windows reads the
+                    ' registry anew: forget the keys of HKLM (written only through the helper) so
+                    ' that what the helper wrote is read back.
+                    Dim tKeys As Type = GetType(Microsoft.Win32.Registry).Assembly.GetType("Microsoft.Win32.KeyHandler")
+                    If tKeys IsNot Nothing Then
+                        Dim sMachine As String = tKeys.GetProperty("MachineStore", Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).GetValue(Nothing, Nothing)
+                        For Each sDir As String In New ArrayList(CType(tKeys.GetField("dir_to_handler", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Hashtable).Keys)
+                            If sDir.StartsWith(sMachine) Then tKeys.GetMethod("Drop", {GetType(String)}).Invoke(Nothing, {sDir})
+                        Next
+                    End If
                 Catch ex As Exception
                     ' Queued entries are dropped on failure so a later flush cannot write them.
                     pv_sSetValueHKLM = Nothing
