@@ -39,6 +39,9 @@ done
 
 # The programs are made for a Japanese system: its culture gives their date and number formats.
 export MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd" LANG=ja_JP.UTF-8
+# Mono takes the culture from LANG but the system code page (Encoding.Default, used for the CSV
+# and text files) from the C library's locale, which is ASCII where no ja_JP locale is installed.
+for c in CTYPE NUMERIC TIME COLLATE MONETARY MESSAGES PAPER NAME ADDRESS TELEPHONE MEASUREMENT IDENTIFICATION; do export LC_$c=C.UTF-8; done
 cd "$inst"
 if [ -n "$DISPLAY" ]; then exec mono "$exe" "$@"; fi
 exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$exe" "$@"

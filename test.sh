@@ -7,6 +7,9 @@ runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 # The tests get a registry of their own (HKCU under HOME, HKLM under MONO_REGISTRY_PATH).
 scratch="$(mktemp -d)"; trap 'rm -rf "$scratch"' EXIT
 export LANG=ja_JP.UTF-8 MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd" HOME="$scratch" MONO_REGISTRY_PATH="$scratch/machine"
+# Mono takes the culture from LANG but the system code page (Encoding.Default, used for the CSV
+# and text files) from the C library's locale, which is ASCII where no ja_JP locale is installed.
+for c in CTYPE NUMERIC TIME COLLATE MONETARY MESSAGES PAPER NAME ADDRESS TELEPHONE MEASUREMENT IDENTIFICATION; do export LC_$c=C.UTF-8; done
 status=0
 for t in "$here"/001_WebUpdateT/tests/bin/Debug/WebUpdateT.Tests.dll "$here"/002_Xam17TS/tests/bin/Debug/Xam17TS.Tests.dll; do
   [ -f "$t" ] || continue

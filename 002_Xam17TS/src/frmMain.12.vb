@@ -461,10 +461,12 @@ Partial Public Class frmMain
                         End If
                     Next
                 Case 1
-                    dtsMainIndex.Rows(iRow).Item(20) = sNewValue
+                    ' The tray's table (check column first) holds memo and DaimonNo in columns 21
+                    ' and 22, the result's in 20 and 21, as in Case 0.
+                    dtsMainIndex.Rows(iRow).Item(21) = sNewValue
                     For iRow_Mtb = 0 To dtsMainTable.Rows.Count - 1
-                        If dtsMainTable.Rows(iRow_Mtb).Item(22) = sDaimonNo Then
-                            dtsMainTable.Rows(iRow_Mtb).Item(21) = sNewValue
+                        If dtsMainTable.Rows(iRow_Mtb).Item(21) = sDaimonNo Then
+                            dtsMainTable.Rows(iRow_Mtb).Item(20) = sNewValue
                         End If
                     Next
             End Select

@@ -18,9 +18,10 @@ Namespace Global.System.Data.OleDb
         Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
         Private Const STORED_DATE As String = "yyyy-MM-dd HH:mm:ss"
 
-        ' Outside string literals: TOP n -> LIMIT n, #date# -> 'yyyy-MM-dd HH:mm:ss', True/False ->
-        ' 1/0, LEFT( RIGHT( ISNULL( -> JLEFT( JRIGHT( JISNULL( (SQLite keywords), ? -> @p1, @p2...
-        ' (marks gets their count), and on a saved query (view) Table.Column -> its column.
+        ' Outside string literals: TOP n -> LIMIT n, #date# -> 'yyyy-MM-dd HH:mm:ss' compared as a
+        ' date (JETDATE), True/False -> 1/0, LEFT( RIGHT( ISNULL( -> JLEFT( JRIGHT( JISNULL( (SQLite
+        ' keywords), ? -> @p1, @p2... (marks gets their count), and on a saved query (view)
+        ' Table.Column -> its column.
         Friend Function Translate(ByVal sql As String, ByVal db As SqliteConnection, ByRef marks As Integer) As String
             Dim parts() As String = Regex.Split(sql, "('(?:[^']|'')*')")
             Dim viewCols As HashSet(Of String) = ViewColumns(String.Join(" ", parts.Where(Function(p, i) i Mod 2 = 0)), db)
@@ -37,7 +38,7 @@ Namespace Global.System.Data.OleDb
                     s = Regex.Replace(s, "(?<![\w.])([A-Za-z_]\w*)\.(\w+)", _
                         Function(m) If(viewCols.Contains(m.Value), """" & m.Value & """", m.Groups(2).Value))
                 End If
-                s = Regex.Replace(s, "#([^#]*)#", Function(m) "'" & Date.Parse(m.Groups(1).Value, Inv).ToString(STORED_DATE, Inv) & "'")
+                s = Regex.Replace(s, "#([^#]*)#", Function(m) "'" & Date.Parse(m.Groups(1).Value, Inv).ToString(STORED_DATE, Inv) & "' COLLATE JETDATE")
                 s = Regex.Replace(s, "\b(LEFT|RIGHT|ISNULL)\s*\(", "J$1(", RegexOptions.IgnoreCase)
                 s = Regex.Replace(s, "\bTrue\b", "1", RegexOptions.IgnoreCase)
                 s = Regex.Replace(s, "\bFalse\b", "0", RegexOptions.IgnoreCase)
@@ -115,6 +116,19 @@ Namespace Global.System.Data.OleDb
                 End If
             End SyncLock
             Return If(re.IsMatch(Convert.ToString(args(1), CultureInfo.InvariantCulture)), 1, 0)
+        End Function
+    End Class
+
+    ' Jet compares a text with a date literal by taking the text as a date (LEFT(Date,10) =
+    ' #2017/05/10#): two texts that are both dates compare as dates, others as texts.
+    <SqliteFunction(Name:="JETDATE", FuncType:=FunctionType.Collation)>
+    Friend Class JetDate
+        Inherits SqliteFunction
+        Public Overrides Function Compare(ByVal param1 As String, ByVal param2 As String) As Integer
+            Dim d1, d2 As Date
+            If Date.TryParse(param1, CultureInfo.InvariantCulture, DateTimeStyles.None, d1) AndAlso _
+               Date.TryParse(param2, CultureInfo.InvariantCulture, DateTimeStyles.None, d2) Then Return d1.CompareTo(d2)
+            Return String.CompareOrdinal(param1, param2)
         End Function
     End Class
 

@@ -15,7 +15,7 @@ Namespace Global.System.Data.OleDb
 
         Shared Sub New()
             For Each t As Type In {GetType(JetLike), GetType(JetLeft), GetType(JetRight), GetType(JetMid), _
-                                   GetType(JetLen), GetType(JetStr), GetType(JetCStr), GetType(JetIsNull)}
+                                   GetType(JetLen), GetType(JetStr), GetType(JetCStr), GetType(JetIsNull), GetType(JetDate)}
                 SqliteFunction.RegisterFunction(t)
             Next
         End Sub
