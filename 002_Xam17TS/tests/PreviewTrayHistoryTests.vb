@@ -33,23 +33,11 @@ Public Class PreviewTrayHistoryTests
                 Dim sWord As String = Directory.CreateDirectory(Path.Combine(.sDataDir(GetYearByFileName(s) - 2000), "Word", s.Substring(0, 4))).FullName
                 File.WriteAllText(Path.Combine(sWord, s & ".DOC"), "")
             Next
-            .sInitWpApp = "Word"
-            .sZenbunKensakuPreView = "Normal"
-            .sUserLevel = "normal"
-            .sUserLevelWindows = "normal"
-            .b2016 = True
-            .b2017 = True
-            .bEnableNendoDialog = False
-            .bEnableRegDialog = False
             .bShowDialogTrayClear = True
         End With
-        pb_bRefNone2016 = False
-        pb_bRefNone2017 = False
         pb_sIndexFilePath = sDb
-        f = New frmMain()
         Using New ModalAnswerer()
-            f.Show()
-            Application.DoEvents()
+            f = ShowMain()
         End Using
     End Sub
 

@@ -20,29 +20,12 @@ Public Class SearchTests
         IO.File.Move(sDb, IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T.mdb"))
         pb_sIndexFilePath = Nothing
         ReDim strctMySubject.sDataDir(17)
-        strctMySubject.sInitWpApp = "Word"
-        strctMySubject.sZenbunKensakuPreView = "Normal"
-        strctMySubject.sUserLevel = "normal"
-        strctMySubject.sUserLevelWindows = "normal"
-        strctMySubject.b2016 = True
-        strctMySubject.b2017 = True
-        strctMySubject.bEnableNendoDialog = False
-        strctMySubject.bEnableRegDialog = False
-        pb_bRefNone2016 = False
-        pb_bRefNone2017 = False
-        f = New frmMain()
-        f.Show()
-        Application.DoEvents()
+        f = ShowMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         f.Close()
         ans.Dispose()
-    End Sub
-
-    Private Shared Sub Press(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-        Application.DoEvents()
     End Sub
 
     ' The grid's questions in order, and the steps of the trail up to the current one.
