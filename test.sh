@@ -4,9 +4,10 @@ set -e
 here="$(cd "$(dirname "$0")" && pwd)"
 dotnet build "$here/Xam2017.sln" -nologo -v q
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-# The tests get a registry of their own (HKCU under HOME, HKLM under MONO_REGISTRY_PATH).
-scratch="$(mktemp -d)"; trap 'rm -rf "$scratch"' EXIT
-export LANG=ja_JP.UTF-8 MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd" HOME="$scratch" MONO_REGISTRY_PATH="$scratch/machine"
+# The tests get a registry of their own (HKCU under HOME, HKLM under MONO_REGISTRY_PATH)
+# and a temp folder (the word-processor stand-ins write the documents they show there).
+scratch="$(mktemp -d)"; trap 'rm -rf "$scratch"' EXIT; mkdir "$scratch/tmp"
+export LANG=ja_JP.UTF-8 MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd" HOME="$scratch" MONO_REGISTRY_PATH="$scratch/machine" TMPDIR="$scratch/tmp"
 # Mono takes the culture from LANG but the system code page (Encoding.Default, used for the CSV
 # and text files) from the C library's locale, which is ASCII where no ja_JP locale is installed.
 for c in CTYPE NUMERIC TIME COLLATE MONETARY MESSAGES PAPER NAME ADDRESS TELEPHONE MEASUREMENT IDENTIFICATION; do export LC_$c=C.UTF-8; done

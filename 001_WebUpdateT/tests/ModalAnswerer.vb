@@ -23,6 +23,7 @@ Public Class ModalAnswerer
     End Sub
 
     Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
+        If InLoad() Then Return
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Modal AndAlso f.Visible AndAlso answered.Add(f) Then
                 Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -36,6 +37,16 @@ Public Class ModalAnswerer
             End If
         Next
     End Sub
+
+    ' True inside a DoEvents of a form's Load (nearer on the stack than a message loop): a dialog
+    ' is answered from its own modal loop, once its Load has set it up.
+    Private Shared Function InLoad() As Boolean
+        For Each fr As StackFrame In New StackTrace().GetFrames()
+            If fr.GetMethod().Name = "OnLoad" Then Return True
+            If fr.GetMethod().Name = "RunLoop" Then Return False
+        Next
+        Return False
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         tmr.Dispose()
