@@ -19,12 +19,28 @@ Namespace DataGridExLib
         ' Mono's check box column starts as if it were editing row 0 (Windows': no row, -1): row 0
         ' then shows the edit's unchecked state instead of its value, and ending that edit in a
         ' grid with no rows fails. The check columns of a table style added here start at -1.
+        Private Shared ReadOnly fEditingRow As Reflection.FieldInfo = GetType(DataGridBoolColumn).GetField("editing_row", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
         Private Sub TableStyleAdded(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
-            Dim f As Reflection.FieldInfo = GetType(DataGridBoolColumn).GetField("editing_row", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            If f Is Nothing OrElse Not TypeOf e.Element Is DataGridTableStyle Then Return
+            If fEditingRow Is Nothing OrElse Not TypeOf e.Element Is DataGridTableStyle Then Return
             For Each c As DataGridColumnStyle In CType(e.Element, DataGridTableStyle).GridColumnStyles
-                If TypeOf c Is DataGridBoolColumn Then f.SetValue(c, -1)
+                If TypeOf c Is DataGridBoolColumn Then fEditingRow.SetValue(c, -1)
             Next
+        End Sub
+
+        ' Mono's check box column also takes the row of a click or key as its edit row when it is
+        ' read-only, and shows the state read then instead of the value the callers set later;
+        ' Windows' read-only column never edits. Read-only check columns are painted with no edit
+        ' row (this also covers the columns added after their table style).
+        Protected Overrides Sub OnPaint(ByVal pe As PaintEventArgs)
+            If fEditingRow IsNot Nothing Then
+                For Each ts As DataGridTableStyle In TableStyles
+                    For Each c As DataGridColumnStyle In ts.GridColumnStyles
+                        If TypeOf c Is DataGridBoolColumn AndAlso c.ReadOnly Then fEditingRow.SetValue(c, -1)
+                    Next
+                Next
+            End If
+            MyBase.OnPaint(pe)
         End Sub
 
         ' Mono's grid also raises DataSourceChanged when its window is made with no data source
@@ -69,6 +85,11 @@ Namespace DataGridExLib
         ' empty list), and fails on the missing row: such a grid is entered without editing.
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
             If Not NoRows() Then MyBase.OnEnter(e)
+        End Sub
+
+        ' On Leave it ends the edit through its list manager, which a grid never bound has not.
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            If ListManager IsNot Nothing Then MyBase.OnLeave(e)
         End Sub
 
         ' Mono goes on passing mouse moves while a drag runs (Windows' drag holds them), and the

@@ -100,6 +100,46 @@ Public Class WebUpdateJobsTests
         Assert.Equal({"ABCDT100003.pdf:False"}, GridRows().Cast(Of DataRow).Select(Function(r) r(4) & ":" & r(1)))
     End Sub
 
+    ' Each row's チェック box shows its value (the first one too); a click on a box toggles both
+    ' the value that the download takes and the box.
+    <Fact>
+    Public Sub CheckColumn_ShowsEachValue_AndAClickTogglesBoth()
+        CallForm("InitTable")
+        Using host As New Form With {.Size = New Drawing.Size(900, 400)}
+            host.Controls.Add(f.dgWebUpdate)
+            host.Show()
+            Application.DoEvents()
+            Assert.Equal("True:True True:True", Boxes())
+            For Each sAfter As String In {"False:False True:True", "True:True True:True"}
+                Dim r As Drawing.Rectangle = f.dgWebUpdate.GetCellBounds(0, 1)
+                For Each iMsg As Integer In {&H201, &H202}
+                    Dim m As Message = Message.Create(f.dgWebUpdate.Handle, iMsg, New IntPtr(If(iMsg = &H201, 1, 0)), New IntPtr((r.Y + r.Height \ 2) << 16 Or (r.X + r.Width \ 2)))
+                    GetType(DataGrid).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgWebUpdate, {m})
+                Next
+                Application.DoEvents()
+                Assert.Equal(sAfter, Boxes())
+            Next
+        End Using
+    End Sub
+
+    ' Each row's value and whether its box is drawn with a tick (dark pixels inside the box).
+    Private Function Boxes() As String
+        Dim g As DataGrid = f.dgWebUpdate
+        Using bmp As New Drawing.Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, g.Width, g.Height))
+            Return String.Join(" ", Enumerable.Range(0, GridRows().Count).Select(Function(i)
+                Dim r As Drawing.Rectangle = g.GetCellBounds(i, 1)
+                Dim bTick As Boolean = False
+                For x As Integer = r.X + r.Width \ 2 - 3 To r.X + r.Width \ 2 + 3
+                    For y As Integer = r.Y + r.Height \ 2 - 3 To r.Y + r.Height \ 2 + 3
+                        bTick = bTick OrElse bmp.GetPixel(x, y).GetBrightness() < 0.3
+                    Next
+                Next
+                Return GridRows()(i)(1) & ":" & bTick
+            End Function))
+        End Using
+    End Function
+
     <Fact>
     Public Sub History_ListsTheUpdateLog()
         Dim rows As Integer = -1

@@ -10,7 +10,7 @@ Imports Xam17T_S
 Public Class SearchTests
     Implements IDisposable
 
-    Private ReadOnly f As frmMain
+    Private f As frmMain
     Private ans As New ModalAnswerer()
 
     Public Sub New()
@@ -96,6 +96,21 @@ Public Class SearchTests
         AssertSearch(">Ｂ方式/Ｂ日程", "S003011", Sub() Press(f.btnJK_B))
         AssertSearch(">後期/Ⅱ期/2次", "T002011", Sub() Press(f.btnJKKouki))
         Assert.Equal("", String.Join("|", ans.Shown))
+    End Sub
+
+    ' A fresh install: the user index takes its years' questions from the master only once the
+    ' window is activated, after the first search has found nothing and left the grid unbound,
+    ' with the focus. 条件クリア takes the focus off that grid and fills it.
+    <Fact>
+    Public Sub FirstSearchEmpty_ClearTakesTheFocusAndFillsTheGrid()
+        f.Close()
+        IO.File.Move(NewDb("db/IndexTbl_T_Master.sql", "ATTACH '" & pb_sIndexFilePath & "' AS u; INSERT INTO MainIndex SELECT * FROM u.MainIndex; DELETE FROM u.MainIndex; UPDATE u.YearSelect SET [Select] = 0;"), _
+                     IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T_Master.mdb"))
+        f = ShowMain()
+        Assert.Same(f.dgResult, f.ActiveControl)
+        Assert.Null(f.dgResult.DataSource)
+        Press(f.btnClearJoken)
+        Assert.Equal(8, Rows().Split(" "c).Length)
     End Sub
 
     ' Steps narrow one another; a search with no hits says so and is rolled back; a step, Back and
