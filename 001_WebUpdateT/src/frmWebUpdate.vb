@@ -315,23 +315,27 @@ Partial Public Class frmWebUpdate
 			 "改めて「" & pv_sUpdateProgramFile & "」を実行してください。", _
 			 pb_csMsgTitle_02, MessageBoxButtons.OK, MessageBoxIcon.Information)
 			Try
-				Dim fs_secure As System.Security.AccessControl.FileSecurity  '#000526
+				Try
+					Dim fs_secure As System.Security.AccessControl.FileSecurity  '#000526
 
-				fs_secure = IO.File.GetAccessControl(pv_sUpdateProgramFile)
+					fs_secure = IO.File.GetAccessControl(pv_sUpdateProgramFile)
 
-				'現在のユーザーの FileSystemAccessRuleを作成
-				Dim fs_Access As _
-				System.Security.AccessControl.FileSystemAccessRule '#000526
-				fs_Access = New System.Security.AccessControl.FileSystemAccessRule( _
-				   System.Environment.UserDomainName & "\" & System.Environment.UserName, _
-				   System.Security.AccessControl.FileSystemRights.FullControl, _
-				   System.Security.AccessControl.AccessControlType.Allow)
+					'現在のユーザーの FileSystemAccessRuleを作成
+					Dim fs_Access As _
+					System.Security.AccessControl.FileSystemAccessRule '#000526
+					fs_Access = New System.Security.AccessControl.FileSystemAccessRule( _
+					   System.Environment.UserDomainName & "\" & System.Environment.UserName, _
+					   System.Security.AccessControl.FileSystemRights.FullControl, _
+					   System.Security.AccessControl.AccessControlType.Allow)
 
-				'ファイルのセキュリティー設定に追加
-				fs_secure.AddAccessRule(fs_Access)
+					'ファイルのセキュリティー設定に追加
+					fs_secure.AddAccessRule(fs_Access)
 
-				'ファイル セキュリティー設定を適用
-				IO.File.SetAccessControl(pv_sUpdateProgramFile, fs_secure)
+					'ファイル セキュリティー設定を適用
+					IO.File.SetAccessControl(pv_sUpdateProgramFile, fs_secure)
+				Catch ex As PlatformNotSupportedException
+					' File ACLs exist only on Windows; elsewhere the program keeps its default rights.
+				End Try
 				Process.Start(pv_sUpdateProgramFile)
 			Catch ex As Exception
 				MessageBox.Show("更新プログラムが起動できません", _

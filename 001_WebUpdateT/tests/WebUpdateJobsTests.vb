@@ -2,6 +2,7 @@ Option Strict Off
 
 Imports System.Net
 Imports System.Reflection
+Imports System.Threading
 Imports System.Windows.Forms
 Imports Xunit
 Imports WebUpdateT
@@ -190,6 +191,21 @@ Public Class WebUpdateJobsTests
             Assert.Equal({"ここでデータベース再構築を行いますか？", "データベース再構築プログラムが見つかりません", "Xam2017が起動できません"}, answers.Shown)
         End Using
         Assert.True(IO.File.Exists(IO.Path.Combine(sRoot, "db/Update/___$$$BootRebuild$$$___.$$$")))
+    End Sub
+
+    <Fact>
+    Public Sub Close_AfterAProgramDownload_StartsTheProgram()
+        ' The downloaded update program: a script that leaves a mark when it runs.
+        Dim sProgram As String = IO.Path.Combine(sRoot, "db/Update/Setup.exe")
+        IO.File.WriteAllText(sProgram, "#!/bin/sh" & vbLf & "touch """ & sProgram & ".ran""" & vbLf)
+        Process.Start("chmod", "+x """ & sProgram & """").WaitForExit()
+        SetField("pv_bProgramUpdate", True)
+        SetField("pv_sUpdateProgramFile", sProgram)
+        Using answers As New ModalAnswerer()
+            CallForm("frmWebUpdate_Closed", Nothing, EventArgs.Empty)
+            Assert.StartsWith("更新プログラムが見つかりました。", answers.Shown.Single())
+        End Using
+        Assert.True(SpinWait.SpinUntil(Function() IO.File.Exists(sProgram & ".ran"), 10000))
     End Sub
 
 End Class

@@ -129,6 +129,19 @@ Public Class OptionsSetupUpdateTests
         f.btnCan.PerformClick()
     End Sub
 
+    ' A template dropped on the list is copied into TempDir\word and listed.
+    <Fact>
+    Public Sub FormatList_DroppedTemplateIsCopiedAndListed()
+        Dim sMine As String = Path.Combine(sRoot, "自作.dot")
+        File.Copy(Path.Combine(sRoot, "Temp", "word", "A4縦.dot"), sMine)
+        Dim f As New frmOption
+        f.Show()
+        Drop(f.lboxSelectFormat, sMine)
+        Assert.True(File.Exists(Path.Combine(sRoot, "Temp", "word", "自作.dot")))
+        Assert.Contains("自作.dot", f.lboxSelectFormat.Items.Cast(Of String))
+        f.btnCan.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub InitSetUp_AsksForAYearThenWritesTheChoices()
         Using ans As New ModalAnswerer()

@@ -113,6 +113,24 @@ Public Class SearchTests
         Assert.Equal(8, Rows().Split(" "c).Length)
     End Sub
 
+    ' At the start a master addition (IndexTbl_T_Master_add.mdb) is merged into the master, and
+    ' its questions reach the user index.
+    <Fact>
+    Public Sub Start_MergesTheMasterAdditionIntoTheIndex()
+        f.Close()
+        Dim sAdd As String = IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T_Master_add.mdb")
+        IO.File.Move(NewDb("db/IndexTbl_T_Master.sql", "ATTACH '" & pb_sIndexFilePath & "' AS u; INSERT INTO MainIndex SELECT * FROM u.MainIndex;"), _
+                     IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T_Master.mdb"))
+        IO.File.Move(NewDb("db/IndexTbl_T_Master.sql", "ATTACH '" & pb_sIndexFilePath & "' AS u; INSERT INTO MainIndex SELECT * FROM u.MainIndex WHERE DaimonNo = 'T001011'; " & _
+                           "UPDATE MainIndex SET DaimonID = 9, DaimonNo = 'T001019', UpdateVer = 1;"), sAdd)
+        f = ShowMain()
+        Assert.Equal("", String.Join("|", ans.Shown))
+        For Each sDb As String In {pb_sIndexFilePath, IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T_Master.mdb")}
+            Assert.Equal({"T001011", "T001012", "T001019"}, Fill(sDb, "SELECT DaimonNo FROM MainIndex WHERE FileID = 1001131 ORDER BY DaimonID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Next
+        Assert.False(IO.File.Exists(sAdd))
+    End Sub
+
     ' Steps narrow one another; a search with no hits says so and is rolled back; a step, Back and
     ' Forward show their rows again; a new search after Back replaces the later steps.
     <Fact>
