@@ -123,6 +123,7 @@ Public Class SearchTests
                      IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T_Master.mdb"))
         IO.File.Move(NewDb("db/IndexTbl_T_Master.sql", "ATTACH '" & pb_sIndexFilePath & "' AS u; INSERT INTO MainIndex SELECT * FROM u.MainIndex WHERE DaimonNo = 'T001011'; " & _
                            "UPDATE MainIndex SET DaimonID = 9, DaimonNo = 'T001019', UpdateVer = 1;"), sAdd)
+        strctMySubject.sInitInstallDir = strctMySubject.sDatabaseDir ' no access-rights tool (caclsmdb.exe) there
         f = ShowMain()
         Assert.Equal("", String.Join("|", ans.Shown))
         For Each sDb As String In {pb_sIndexFilePath, IO.Path.Combine(strctMySubject.sDatabaseDir, "IndexTbl_T_Master.mdb")}
