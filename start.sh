@@ -3,7 +3,8 @@
 # Builds everything, lays out an install under $XAM_ROOT (default ~/xam2017) where none exists
 # yet (InstallDir, DatabaseDir, TempDir, SourceDir and the installed INFO\ProductVersion in HKLM,
 # empty databases made from the shipped schemas, the test templates in TempDir), copies the built programs and stand-ins into
-# InstallDir, and runs the program under Mono (under xvfb-run where there is no display).
+# InstallDir, makes sure the desktop folder exists, and runs the program under Mono (under
+# xvfb-run where there is no display).
 set -e
 here="$(cd "$(dirname "$0")" && pwd)"
 prog="$1"; shift || true
@@ -19,6 +20,10 @@ mkdir -p "$inst" "$db/Update" "$root/Temp" "$root/Source"
 for d in 001_WebUpdateT/src 002_Xam17TS/src stubs/XamRegTool; do
   [ -d "$here/$d/bin/Debug" ] && cp -r "$here/$d/bin/Debug/." "$inst/"
 done
+# The installed program's own tools and system-information scripts, as stand-ins (see README).
+for t in RebuildDB2 XamCopyTool2 caclssdr; do cp "$here/stubs/XamTools/bin/Debug/XamTools.exe" "$inst/$t.exe"; done
+cp "$here"/stubs/sysinfo/*.cmd "$inst/"
+mkdir -p "$HOME/Desktop"   # where the system information report is written
 if [ $fresh = 1 ]; then
   reg="$root/Temp/install.reg"
   printf 'LANRILOR\\XAM2017\\Earth\r\n%s\r\n%s\r\n' \

@@ -7,6 +7,9 @@ runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 # The tests get a registry of their own (HKCU under HOME, HKLM under MONO_REGISTRY_PATH)
 # and a temp folder (the word-processor stand-ins write the documents they show there).
 scratch="$(mktemp -d)"; trap 'rm -rf "$scratch"' EXIT; mkdir "$scratch/tmp"
+# The runner runs from a copy: its folder is the tested program's StartupPath, where the tests lay
+# out what an install holds there.
+cp -r "$(dirname "$runner")" "$scratch/runner"; runner="$scratch/runner/$(basename "$runner")"
 export LANG=ja_JP.UTF-8 MONO_IOMAP=all ComSpec="$here/stubs/cmd/cmd" HOME="$scratch" MONO_REGISTRY_PATH="$scratch/machine" TMPDIR="$scratch/tmp"
 # Mono takes the culture from LANG but the system code page (Encoding.Default, used for the CSV
 # and text files) from the C library's locale, which is ASCII where no ja_JP locale is installed.

@@ -184,13 +184,22 @@ Public Class WebUpdateJobsTests
     End Sub
 
     <Fact>
-    Public Sub Close_AfterAnIndexUpdate_LeavesTheRebuildFlagAndStartsTheMainProgram()
+    Public Sub Close_AfterAnIndexUpdate_RebuildsOnceAndTheRebuildStartsTheMainProgram()
+        ' InstallDir holds the rebuild tool (its stand-in) and a Xam17T_S.exe that records its start.
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XamTools.exe"), IO.Path.Combine(sRoot, "RebuildDB2.exe"))
+        IO.File.WriteAllText(IO.Path.Combine(sRoot, "Xam17T_S.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf)
+        Process.Start("chmod", "+x """ & IO.Path.Combine(sRoot, "Xam17T_S.exe") & """").WaitForExit()
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\LANRILOR\XAM2017\Earth")
+            k.SetValue("DatabaseDir", strctMySubject.sDatabaseDir)
+            k.Flush() ' on disk for the rebuild tool
+        End Using
         SetField("pv_bBootRebuildDB", True)
         Using answers As New ModalAnswerer(DialogResult.Yes)
             CallForm("frmWebUpdate_Closed", Nothing, EventArgs.Empty)
-            Assert.Equal({"ここでデータベース再構築を行いますか？", "データベース再構築プログラムが見つかりません", "Xam2017が起動できません"}, answers.Shown)
+            Assert.Equal({"ここでデータベース再構築を行いますか？"}, answers.Shown)
         End Using
-        Assert.True(IO.File.Exists(IO.Path.Combine(sRoot, "db/Update/___$$$BootRebuild$$$___.$$$")))
+        Assert.True(SpinWait.SpinUntil(Function() IO.File.Exists(IO.Path.Combine(sRoot, "Xam17T_S.exe.args")), 10000))
+        Assert.False(IO.File.Exists(IO.Path.Combine(sRoot, "db/Update/___$$$BootRebuild$$$___.$$$")))
     End Sub
 
     <Fact>

@@ -243,24 +243,75 @@ Public Class OptionsSetupUpdateTests
         Assert.Equal(24, pb_nWebUpdateInfo) ' trial days left
     End Sub
 
-    <Fact>
-    Public Sub ToolsAndSystemInfo_WithoutTheirProgramsSayWhatIsMissing()
+    ' The installed program's tools and system-information scripts beside the running program
+    ' (StartupPath), as start.sh lays their stand-ins into InstallDir, with a Xam17T_S.exe there that
+    ' records its start; and the desktop, where the report goes.
+    Private Function InstallTools() As String
+        Dim sDir As String = Application.StartupPath
+        Dim sFiles As New List(Of String)
+        For Each s As String In Directory.GetFiles(Path.Combine(sRepo, "stubs/sysinfo"), "*.cmd")
+            sFiles.Add(Path.Combine(sDir, Path.GetFileName(s)))
+            File.Copy(s, sFiles.Last(), True)
+        Next
+        For Each sTool As String In {"RebuildDB2", "XamCopyTool2", "caclssdr"}
+            File.Copy(Path.Combine(sRepo, "stubs/XamTools/bin/Debug/XamTools.exe"), Path.Combine(sDir, sTool & ".exe"), True)
+        Next
+        sFiles.Add(Path.Combine(sDir, "Xam17T_S.exe"))
+        File.WriteAllText(sFiles.Last(), "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf)
+        Process.Start(New ProcessStartInfo("chmod", "+x """ & String.Join(""" """, sFiles) & """") With {.UseShellExecute = False}).WaitForExit()
+        File.Delete(sFiles.Last() & ".args")
         Dim sInfo As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Xam2017システム情報.txt")
         Directory.CreateDirectory(Path.GetDirectoryName(sInfo))
-        Using ans As New ModalAnswerer()
+        File.Delete(sInfo)
+        Return sInfo
+    End Function
+
+    ' Cancel writes nothing; OK writes every section, the scripts' and the processor's included.
+    <Fact>
+    Public Sub SystemInfo_WritesTheReportWithEverySection()
+        Dim sInfo As String = InstallTools()
+        Dim sAsk As String = "システム情報を取得しますか？" & vbCrLf & vbCrLf & "プログラムの動作に問題がある場合、システム情報をサポートに送ることにより問題解決の役に立つ場合があります。"
+        Using ans As New ModalAnswerer(DialogResult.Cancel)
             Dim f As frmMain = StartMain("noupdate")
-            For Each m As MenuItem In {f.MenuTRebuildDB, f.MenuTCaclssdr, f.MenuTInstData, f.MenuHSystemInfo}
-                m.PerformClick()
-            Next
-            Assert.Equal("データベース再構築を行うため、Xam2017を終了します。|データベース再構築プログラムが見つかりません|" &
-                         "アクセス権の変更プログラムが見つかりません|問題のインストールを行うためには一度プログラムを終了します。|コピーツールが見つかりません|" &
-                         "システム情報を取得しますか？" & vbCrLf & vbCrLf & "プログラムの動作に問題がある場合、システム情報をサポートに送ることにより問題解決の役に立つ場合があります。|" &
-                         "システム情報を取得できません", String.Join("|", ans.Shown))
-            Assert.False(f.IsDisposed)
+            f.MenuHSystemInfo.PerformClick()
+            Assert.Equal({sAsk}, ans.Shown)
+            Assert.False(File.Exists(sInfo))
             f.Close()
         End Using
-        ' Written up to the first script (getdnfwv.cmd), which is not there.
-        Assert.EndsWith(vbCrLf & vbCrLf & "■OS" & vbCrLf & Environment.OSVersion.VersionString & vbCrLf & vbCrLf, File.ReadAllText(sInfo, Text.Encoding.GetEncoding("shift_jis")))
+        Using ans As New ModalAnswerer()
+            Dim f As frmMain = StartMain("noupdate")
+            f.MenuHSystemInfo.PerformClick()
+            Assert.Equal({sAsk, "システム情報を取得しました。" & vbCrLf & vbCrLf & "デスクトップに作成された「Xam2017システム情報」というファイルをメールに添付してお送りください。"}, ans.Shown)
+            f.Close()
+        End Using
+        Dim sLines() As String = File.ReadAllText(sInfo, Text.Encoding.GetEncoding("shift_jis")).Split({vbCrLf}, StringSplitOptions.None)
+        Assert.Equal({"■OS", "■.NET Framework", "■Webブラウザ", "■Word", "■CPU", "■メモリ", "■ディスク", "■レジストリ"}, sLines.Where(Function(s) s.StartsWith("■")))
+        Assert.Contains("CreationClassName:Win32_Processor", sLines)
+        Assert.Contains("    InstallDir    string    " & sInstall, sLines)
+    End Sub
+
+    ' データベース再構築 starts the rebuild, which removes the marker that WebUpdateT left and
+    ' starts the program again, and the window closes; データファイルのアクセス権の変更 starts its
+    ' tool and the window stays. (問題データのインストール ends this process: End.)
+    <Fact>
+    Public Sub Tools_StartTheirPrograms()
+        InstallTools()
+        Using ans As New ModalAnswerer()
+            Dim f As frmMain = StartMain("noupdate")
+            Dim sMarker As String = Path.Combine(Directory.CreateDirectory(Path.Combine(strctMySubject.sDatabaseDir, "Update")).FullName, "___$$$BootRebuild$$$___.$$$")
+            File.WriteAllText(sMarker, "")
+            Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KEY)
+                k.SetValue("DatabaseDir", strctMySubject.sDatabaseDir)
+                k.Flush() ' on disk for the rebuild tool
+            End Using
+            f.MenuTCaclssdr.PerformClick()
+            Assert.False(f.IsDisposed)
+            f.MenuTRebuildDB.PerformClick()
+            Assert.Equal({"データベース再構築を行うため、Xam2017を終了します。"}, ans.Shown)
+            Assert.True(f.IsDisposed)
+            Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(Path.Combine(Application.StartupPath, "Xam17T_S.exe.args")), 10000))
+            Assert.False(File.Exists(sMarker))
+        End Using
     End Sub
 
 End Class
