@@ -2,8 +2,8 @@ Option Strict Off
 
 Imports System.Reflection
 
-' Test helper: databases made from the shipped schemas, and SQL run through the program's own
-' OleDb stand-in (shared by both programs' tests).
+' Test helper: databases made from the shipped schemas, SQL run through the program's own OleDb
+' stand-in, and programs that record their start (shared by both programs' tests).
 Friend Module TestDb
 
     ' A new database from a schema of the repository (path from the project folder), plus rows.
@@ -24,5 +24,11 @@ Friend Module TestDb
         Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbDataAdapter"), sql, cn).Fill(ds, "t")
         Return ds.Tables("t")
     End Function
+
+    ' A program at sPath that, when started, writes the arguments it got to sPath & ".args".
+    Friend Sub RecordingProgram(ByVal sPath As String)
+        IO.File.WriteAllText(sPath, "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf)
+        Process.Start(New ProcessStartInfo("chmod", "+x """ & sPath & """") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
 
 End Module

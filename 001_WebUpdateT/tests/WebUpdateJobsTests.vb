@@ -187,8 +187,7 @@ Public Class WebUpdateJobsTests
     Public Sub Close_AfterAnIndexUpdate_RebuildsOnceAndTheRebuildStartsTheMainProgram()
         ' InstallDir holds the rebuild tool (its stand-in) and a Xam17T_S.exe that records its start.
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XamTools.exe"), IO.Path.Combine(sRoot, "RebuildDB2.exe"))
-        IO.File.WriteAllText(IO.Path.Combine(sRoot, "Xam17T_S.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf)
-        Process.Start("chmod", "+x """ & IO.Path.Combine(sRoot, "Xam17T_S.exe") & """").WaitForExit()
+        RecordingProgram(IO.Path.Combine(sRoot, "Xam17T_S.exe"))
         Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\LANRILOR\XAM2017\Earth")
             k.SetValue("DatabaseDir", strctMySubject.sDatabaseDir)
             k.Flush() ' on disk for the rebuild tool
@@ -204,17 +203,16 @@ Public Class WebUpdateJobsTests
 
     <Fact>
     Public Sub Close_AfterAProgramDownload_StartsTheProgram()
-        ' The downloaded update program: a script that leaves a mark when it runs.
+        ' The downloaded update program: one that records its start.
         Dim sProgram As String = IO.Path.Combine(sRoot, "db/Update/Setup.exe")
-        IO.File.WriteAllText(sProgram, "#!/bin/sh" & vbLf & "touch """ & sProgram & ".ran""" & vbLf)
-        Process.Start("chmod", "+x """ & sProgram & """").WaitForExit()
+        RecordingProgram(sProgram)
         SetField("pv_bProgramUpdate", True)
         SetField("pv_sUpdateProgramFile", sProgram)
         Using answers As New ModalAnswerer()
             CallForm("frmWebUpdate_Closed", Nothing, EventArgs.Empty)
             Assert.StartsWith("更新プログラムが見つかりました。", answers.Shown.Single())
         End Using
-        Assert.True(SpinWait.SpinUntil(Function() IO.File.Exists(sProgram & ".ran"), 10000))
+        Assert.True(SpinWait.SpinUntil(Function() IO.File.Exists(sProgram & ".args"), 10000))
     End Sub
 
 End Class

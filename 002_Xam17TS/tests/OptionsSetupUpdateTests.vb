@@ -28,8 +28,7 @@ Public Class OptionsSetupUpdateTests
         My.Computer.FileSystem.CopyDirectory(Path.Combine(sRepo, "002_Xam17TS/templates/word"), Path.Combine(sRoot, "Temp", "word"))
         Directory.CreateDirectory(sInstall)
         File.Copy(Path.Combine(sRepo, "stubs/XamRegTool/bin/Debug/XamRegTool.exe"), Path.Combine(sInstall, "XamRegTool.exe"))
-        File.WriteAllText(Path.Combine(sInstall, "WebUpdateT.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf)
-        Process.Start(New ProcessStartInfo("chmod", "+x " & Path.Combine(sInstall, "WebUpdateT.exe")) With {.UseShellExecute = False}).WaitForExit()
+        RecordingProgram(Path.Combine(sInstall, "WebUpdateT.exe"))
         Registry.CurrentUser.DeleteSubKeyTree(KEY, False)
         For Each v As String() In {({"", "InstallDir", sInstall}), ({"", "TempDir", Path.Combine(sRoot, "Temp")}), ({"", "SourceDir", "Z:\Source"}),
                                    ({"", "DataDir16", ""}), ({"", "DataDir17", ""}), ({"\INFO", "INSTDATE", Format(Now.AddDays(-5), "yyyy/MM/dd HH:mm:ss")})}
@@ -256,10 +255,9 @@ Public Class OptionsSetupUpdateTests
         For Each sTool As String In {"RebuildDB2", "XamCopyTool2", "caclssdr"}
             File.Copy(Path.Combine(sRepo, "stubs/XamTools/bin/Debug/XamTools.exe"), Path.Combine(sDir, sTool & ".exe"), True)
         Next
-        sFiles.Add(Path.Combine(sDir, "Xam17T_S.exe"))
-        File.WriteAllText(sFiles.Last(), "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf)
         Process.Start(New ProcessStartInfo("chmod", "+x """ & String.Join(""" """, sFiles) & """") With {.UseShellExecute = False}).WaitForExit()
-        File.Delete(sFiles.Last() & ".args")
+        RecordingProgram(Path.Combine(sDir, "Xam17T_S.exe"))
+        File.Delete(Path.Combine(sDir, "Xam17T_S.exe.args"))
         Dim sInfo As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Xam2017システム情報.txt")
         Directory.CreateDirectory(Path.GetDirectoryName(sInfo))
         File.Delete(sInfo)
