@@ -13,9 +13,10 @@ Imports Microsoft.Win32
 Module XamTools
 
     Function Main(ByVal args() As String) As Integer
-        Dim sDir As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location)
+        Dim sExe As String = Reflection.Assembly.GetEntryAssembly().Location
+        Dim sDir As String = IO.Path.GetDirectoryName(sExe)
         Try
-            Select Case IO.Path.GetFileNameWithoutExtension(Reflection.Assembly.GetEntryAssembly().Location).ToLower()
+            Select Case IO.Path.GetFileNameWithoutExtension(sExe).ToLower()
                 Case "rebuilddb2"
                     Dim sDatabaseDir As String = Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\LANRILOR\XAM2017\Earth", "DatabaseDir", "")
                     IO.File.Delete(IO.Path.Combine(sDatabaseDir, "Update", "___$$$BootRebuild$$$___.$$$"))
