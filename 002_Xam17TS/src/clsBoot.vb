@@ -42,7 +42,12 @@ Public Class clsBoot
         Application.EnableVisualStyles()
         objMain = New frmMain
         objMain.Tag = Command()
-        System.Windows.Forms.Application.Run(objMain)
+        Try
+            System.Windows.Forms.Application.Run(objMain)
+        Catch ex As ObjectDisposedException When objMain.IsDisposed
+            ' Load closed the main form (the rebuild asked for at start): Windows' Run ends then,
+            ' Mono's goes on to show the disposed form.
+        End Try
 
         If bOwned Then objMutex.ReleaseMutex()
         objMutex.Close()

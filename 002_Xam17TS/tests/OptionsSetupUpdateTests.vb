@@ -312,4 +312,40 @@ Public Class OptionsSetupUpdateTests
         End Using
     End Sub
 
+    ' The start finds the marker: OK ends it (a clean return from the boot) and the rebuild removes
+    ' the marker and starts the program again.
+    <Fact>
+    Public Sub Start_WithTheRebuildMarker_EndsAndTheRebuildStartsTheProgram()
+        InstallTools()
+        Dim sDb As String = Path.Combine(sRoot, "Database")
+        Dim sMarker As String = Path.Combine(Directory.CreateDirectory(Path.Combine(sDb, "Update")).FullName, "___$$$BootRebuild$$$___.$$$")
+        File.WriteAllText(sMarker, "")
+        File.Move(NewDb("db/IndexTbl_T.sql"), Path.Combine(sDb, "IndexTbl_T.mdb"))
+        Registry.SetValue("HKEY_CURRENT_USER\" & KEY, "WpApp", "Word")
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KEY)
+            k.SetValue("DatabaseDir", sDb)
+            k.Flush() ' on disk for the rebuild tool
+        End Using
+        ' On a thread of its own, as in its own process: Mono leaves the ended start's quit message
+        ' in that thread's queue.
+        Dim sShown As String = Nothing, exBoot As Exception = Nothing
+        Dim t As New Threading.Thread(Sub()
+                                          Try
+                                              Using ans As New ModalAnswerer()
+                                                  clsBoot.main()
+                                                  sShown = ans.Shown.Last()
+                                              End Using
+                                          Catch ex As Exception
+                                              exBoot = ex
+                                          End Try
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        t.Join()
+        Assert.Null(exBoot)
+        Assert.Equal("データベース再構築を行うため、Xam2017を終了します。", sShown)
+        Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(Path.Combine(Application.StartupPath, "Xam17T_S.exe.args")), 10000))
+        Assert.False(File.Exists(sMarker))
+    End Sub
+
 End Class
