@@ -288,6 +288,18 @@ Public Class OptionsSetupUpdateTests
         Assert.Contains("    InstallDir    string    " & sInstall, sLines)
     End Sub
 
+    ' The marker that WebUpdateT leaves for a rebuild, under sDb, which becomes the installed
+    ' DatabaseDir, where the rebuild tool looks.
+    Private Function RebuildMarker(ByVal sDb As String) As String
+        Dim sMarker As String = Path.Combine(Directory.CreateDirectory(Path.Combine(sDb, "Update")).FullName, "___$$$BootRebuild$$$___.$$$")
+        File.WriteAllText(sMarker, "")
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KEY)
+            k.SetValue("DatabaseDir", sDb)
+            k.Flush() ' on disk for the rebuild tool
+        End Using
+        Return sMarker
+    End Function
+
     ' データベース再構築 starts the rebuild, which removes the marker that WebUpdateT left and
     ' starts the program again, and the window closes; データファイルのアクセス権の変更 starts its
     ' tool and the window stays. (問題データのインストール ends this process: End.)
@@ -296,12 +308,7 @@ Public Class OptionsSetupUpdateTests
         InstallTools()
         Using ans As New ModalAnswerer()
             Dim f As frmMain = StartMain("noupdate")
-            Dim sMarker As String = Path.Combine(Directory.CreateDirectory(Path.Combine(strctMySubject.sDatabaseDir, "Update")).FullName, "___$$$BootRebuild$$$___.$$$")
-            File.WriteAllText(sMarker, "")
-            Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KEY)
-                k.SetValue("DatabaseDir", strctMySubject.sDatabaseDir)
-                k.Flush() ' on disk for the rebuild tool
-            End Using
+            Dim sMarker As String = RebuildMarker(strctMySubject.sDatabaseDir)
             f.MenuTCaclssdr.PerformClick()
             Assert.False(f.IsDisposed)
             f.MenuTRebuildDB.PerformClick()
@@ -318,14 +325,9 @@ Public Class OptionsSetupUpdateTests
     Public Sub Start_WithTheRebuildMarker_EndsAndTheRebuildStartsTheProgram()
         InstallTools()
         Dim sDb As String = Path.Combine(sRoot, "Database")
-        Dim sMarker As String = Path.Combine(Directory.CreateDirectory(Path.Combine(sDb, "Update")).FullName, "___$$$BootRebuild$$$___.$$$")
-        File.WriteAllText(sMarker, "")
+        Dim sMarker As String = RebuildMarker(sDb)
         File.Move(NewDb("db/IndexTbl_T.sql"), Path.Combine(sDb, "IndexTbl_T.mdb"))
         Registry.SetValue("HKEY_CURRENT_USER\" & KEY, "WpApp", "Word")
-        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey(KEY)
-            k.SetValue("DatabaseDir", sDb)
-            k.Flush() ' on disk for the rebuild tool
-        End Using
         ' On a thread of its own, as in its own process: Mono leaves the ended start's quit message
         ' in that thread's queue.
         Dim sShown As String = Nothing, exBoot As Exception = Nothing
