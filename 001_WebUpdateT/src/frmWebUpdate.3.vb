@@ -188,6 +188,7 @@ Partial Public Class frmWebUpdate
 		End Try
 
 		If pb_bRequestSkip Then strError = pv_csRequestSkip
+		If strError <> "" Then Get_NewestDataUpdateMDB = strError
 
 	End Function
 
@@ -288,7 +289,7 @@ Partial Public Class frmWebUpdate
 										";Persist Security Info=False"
 
 			If pb_bRequestSkip Then
-				strError = pv_csRequestSkip
+				Get_AllDataUpdateMDBonlyProgram = pv_csRequestSkip
 				Exit Function
 			End If
 
@@ -298,7 +299,7 @@ Partial Public Class frmWebUpdate
 			da.Fill(ds, pv_csDT_WebUpdate)
 
 			If pb_bRequestSkip Then
-				strError = pv_csRequestSkip
+				Get_AllDataUpdateMDBonlyProgram = pv_csRequestSkip
 				Exit Function
 			End If
 
@@ -470,7 +471,7 @@ Partial Public Class frmWebUpdate
 										   ";Persist Security Info=False"
 
 			If pb_bRequestSkip Then
-				strError = pv_csRequestSkip
+				Get_AllDataUpdateMDBwithoutProgram = pv_csRequestSkip
 				Exit Function
 			End If
 
@@ -480,7 +481,7 @@ Partial Public Class frmWebUpdate
 			da.Fill(ds, pv_csDT_WebUpdate)
 
 			If pb_bRequestSkip Then
-				strError = pv_csRequestSkip
+				Get_AllDataUpdateMDBwithoutProgram = pv_csRequestSkip
 				Exit Function
 			End If
 
