@@ -306,6 +306,10 @@ Partial Public Class frmWebUpdate
                     MessageBox.Show(sResponse)
                 End If
                 dgWebUpdate.Enabled = True
+                btnHistory.Enabled = True
+                btnDownLoad.Enabled = True
+                btnStop.Enabled = False
+                btnClose.Enabled = True
                 Exit Sub
             End If
             ' NoLoad is first emptied, then refilled with every unchecked row (year in column 9,
@@ -321,6 +325,10 @@ Partial Public Class frmWebUpdate
                             MessageBox.Show(sResponse)
                         End If
                         dgWebUpdate.Enabled = True
+                        btnHistory.Enabled = True
+                        btnDownLoad.Enabled = True
+                        btnStop.Enabled = False
+                        btnClose.Enabled = True
                         Exit Sub
                     End If
                 End If
