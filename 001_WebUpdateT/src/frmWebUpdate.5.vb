@@ -468,6 +468,8 @@ Skip2:
 
             Exit Sub
 
+        Finally
+            myForm.Dispose()
         End Try
 
     End Sub
@@ -523,6 +525,8 @@ Skip2:
 
             Exit Sub
 
+        Finally
+            Cnn.Close()
         End Try
 
     End Sub
@@ -862,6 +866,8 @@ Skip2:
 
             sResultMessage = ex.Message
 
+        Finally
+            IstCnn.Close()
         End Try
 
         UpdateBunruiIndex = sResultMessage
