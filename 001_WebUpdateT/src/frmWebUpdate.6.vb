@@ -148,6 +148,8 @@ Partial Public Class frmWebUpdate
             ' No transaction is used, so rows written before the failure stay in the local
             ' database.
             strMessage = ex.Message
+        Finally
+            cn.Dispose()
         End Try
 
         Return strMessage
@@ -271,6 +273,8 @@ Partial Public Class frmWebUpdate
 
         Catch ex As Exception
             strMessage = ex.Message
+        Finally
+            cn.Dispose()
         End Try
 
         Return strMessage

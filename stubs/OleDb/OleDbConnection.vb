@@ -59,6 +59,10 @@ Namespace Global.System.Data.OleDb
             If _db IsNot Nothing Then _db.Close()
         End Sub
 
+        Public Sub Dispose()
+            Close()
+        End Sub
+
         ' Only the table list (OleDbSchemaGuid.Tables) is asked for: TABLE_NAME is column 2.
         Public Function GetOleDbSchemaTable(ByVal schema As Guid, ByVal restrictions() As Object) As DataTable
             Dim t As New DataTable("Tables")
