@@ -324,6 +324,8 @@ Partial Public Class frmWebUpdate
         Catch ex As Exception
             ' Any failure is reported as its message text. An empty return string means success.
             sErrorMessage = ex.Message
+        Finally
+            cn.Close()
         End Try
 
         Return sErrorMessage
