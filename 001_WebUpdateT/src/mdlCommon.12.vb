@@ -362,8 +362,8 @@ Partial Module mdlCommon
                 Exit Sub
             End If
             conUserDB.Open()
-            ' Marks the user connection as open. The handler closes the connection and the
-            ' progress window only when this is set.
+            ' Marks the user connection as open. The handler closes the connection only when
+            ' this is set.
             bBeginTrans = True
             comUserDB.Connection = conUserDB
             ''' データを削除
@@ -506,13 +506,13 @@ Partial Module mdlCommon
         Catch ex As Exception
             If bBeginTrans Then
                 conUserDB.Close()
-                If bViewProgress Then
-                    Fm2.Close()
-                    Fm2.Dispose()
-                End If
+            End If
+            If bViewProgress Then
+                Fm2.Close()
+                Fm2.Dispose()
             End If
             ' Reports through Err, which the handler sets from the caught exception. The progress
-            ' window is closed here only when the user connection had been opened.
+            ' window is closed here whenever it was shown.
             MessageBox.Show("mdlCommon:CopyMDB_MasterToUser：" & Err.Number & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
