@@ -101,7 +101,7 @@ Partial Module mdlCommon
                     ' the leading "" & turns a null file name into an empty string.
                     sSQLString = sSQLString & ("'" & Replace("" & .Rows(i).Item("FileName"), "'", "''") & "',")                  'ファイル名
                     sSQLString = sSQLString & "#" & Format(.Rows(i).Item("UpdDate"), FORMAT_DATETIME) & "#" & ","      '日付
-                    sSQLString = sSQLString & ("'" & Replace(Trim(.Rows(i).Item("Text")), "'", "''", 1, -1, CompareMethod.Text) & "'" & ",")               'テキスト
+                    sSQLString = sSQLString & ("'" & Replace(Trim("" & .Rows(i).Item("Text")), "'", "''", 1, -1, CompareMethod.Text) & "'" & ",")               'テキスト
                     sSQLString = sSQLString & (.Rows(i).Item("Priority") & ",")                                     '優先度
                     sSQLString = sSQLString & (.Rows(i).Item("Ver") & ",")                                 'バージョン
                     sSQLString = sSQLString & (.Rows(i).Item("Release") & ")")                                     'リリース番号
@@ -149,14 +149,14 @@ Partial Module mdlCommon
             bConnected = False
 
         Catch ex As Exception
-            ' Only a failure after the destination was opened closes it and the window here; every
-            ' failure ends in the message box below.
+            ' Only a failure after the destination was opened closes it here; the window is closed
+            ' on every failure, and every failure ends in the message box below.
             If bConnected = True Then
                 cn_Dst.Close()
-                If bViewProgress Then
-                    frmProgress1.Close()
-                    frmProgress1.Dispose()
-                End If
+            End If
+            If bViewProgress Then
+                frmProgress1.Close()
+                frmProgress1.Dispose()
             End If
             MessageBox.Show("mdlCommon:CopyMDB_UpdateLog：" & CStr(Err.Number) & vbCrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -523,9 +523,9 @@ Partial Module mdlCommon
 
                 Console.WriteLine(sWhoami)
 
-                ' Case-insensitive substring test on the user name. Or does not short-circuit, so
+                ' Case-insensitive whole-name test on each member line. Or does not short-circuit, so
                 ' IsUserAnAdmin is always called as well; either one being true gives True.
-                Return 0 < InStr(sWhoami.ToLower, System.Environment.UserName.ToLower) Or IsUserAnAdmin()
+                Return HasMemberLine(sWhoami, System.Environment.UserName) Or IsUserAnAdmin()
             Case Else
                 exec.StartInfo.FileName = System.Environment.GetEnvironmentVariable("ComSpec")
                 With exec
@@ -565,6 +565,15 @@ Partial Module mdlCommon
                 'Administratorを含む文字列の検索
                 Return 0 < InStr(sWhoami.ToLower, ("Administrators").ToLower) Or 0 < InStr(sWhoami.ToLower, "Admins".ToLower)
         End Select
+    End Function
+
+    Private Function HasMemberLine(ByVal sText As String, ByVal sUser As String) As Boolean
+        Dim sName As String = sUser.ToLower()
+        For Each sRaw As String In sText.Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+            Dim sLine As String = sRaw.Trim().ToLower()
+            If sLine = sName OrElse sLine.EndsWith("\" & sName) Then Return True
+        Next
+        Return False
     End Function
 
 
