@@ -275,7 +275,7 @@ Partial Module mdlCommon
                             pb_sSQLstringWhere = pb_sSQLstringWhere & ")"
                         ElseIf "" <> sExcludeR Then
                             '「フレーズ」形式だが数値の右辺のみのNOT
-                            pb_sSQLstringWhere = pb_sSQLstringWhere & " AND NOT ("
+                            pb_sSQLstringWhere = pb_sSQLstringWhere & "NOT ("
                             pb_sSQLstringWhere = pb_sSQLstringWhere & "MainIndex.ExamText LIKE '%" & sExcludeR & "%'"
                             pb_sSQLstringWhere = pb_sSQLstringWhere & ")"
                         End If
