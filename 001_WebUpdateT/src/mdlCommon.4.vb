@@ -166,6 +166,7 @@ Partial Module mdlCommon
             sTemp = Err.Number
             sErrMsg = Err.Description
             Set_SetName = sTemp
+            clsConnect.Close()
         End Try
 
     End Function
@@ -222,6 +223,7 @@ Partial Module mdlCommon
             sTemp = Err.Number
             sErrMsg = Err.Description
             Del_TestLogIndex = sTemp
+            clsConnect.Close()
         End Try
 
     End Function
@@ -250,8 +252,8 @@ Partial Module mdlCommon
         Dim sErrMsg As String
         Dim strctMain() As HISTORYINDEX = Nothing
 
-        Dim FileStreamObj As FileStream
-        Dim objWriter As StreamWriter
+        Dim FileStreamObj As FileStream = Nothing
+        Dim objWriter As StreamWriter = Nothing
 
         Try
             sErrMsg = ""
@@ -319,6 +321,11 @@ Partial Module mdlCommon
         Catch excp As Exception
             sErrMsg = Err.Number & ":" & Err.Description
             Export_His_CSV = sErrMsg
+            Try
+                If Not objWriter Is Nothing Then objWriter.Close()
+                If Not FileStreamObj Is Nothing Then FileStreamObj.Close()
+            Catch
+            End Try
         End Try
 
     End Function
@@ -386,6 +393,7 @@ Partial Module mdlCommon
                     ' テストキーの取得・設定
                     sTemp = GetMaxTestRenban(iMaxTestKey, sErrMsg)
                     If sTemp <> "" Then
+                        objReader.close()
                         Inport_His_CSV = sTemp
                         Exit Function
                     End If
@@ -397,6 +405,7 @@ Partial Module mdlCommon
                     If iCurrTestID <> strctHisst.iTestID Then
                         sTemp = GetMaxTestID(iMaxTestID, sErrMsg)
                         If sTemp <> "" Then
+                            objReader.close()
                             Inport_His_CSV = sTemp
                             Exit Function
                         End If
@@ -434,6 +443,7 @@ Partial Module mdlCommon
 
         Catch excp As Exception
             sErrMsg = Err.Number & ":" & Err.Description
+            If Not objReader Is Nothing Then objReader.close()
 
             Inport_His_CSV = sErrMsg
         End Try
@@ -510,6 +520,7 @@ Partial Module mdlCommon
         Catch excp As Exception
             sErrMsg = Err.Description
             AddTestLogIndex = Err.Number
+            clsConnect.Close()
         End Try
 
     End Function
@@ -651,10 +662,10 @@ Partial Module mdlCommon
             divideHistoryData = strctHistory
 
         Catch excp As Exception
-            ' A malformed line shows a message box and still returns the partly filled record,
-            ' which the caller goes on to use.
+            ' A malformed line shows a message box and the error is raised again to the caller.
             MsgBox("エラー：" & CStr(Err.Number) & vbCrLf & Err.Description)
             divideHistoryData = strctHistory
+            Throw
 
         End Try
 

@@ -251,6 +251,16 @@ Public Class PreviewTrayHistoryTests
         End Using
         Assert.Equal("3|2|2016/11/20 10:30:00|T004T11|期末", Index(sDb, "SELECT TestKey, TestID, Date, DaimonNo, SetName FROM TestLogIndex WHERE TestKey > 2"))
         Assert.Equal("2016/11/20\期末", TreeNode("2016/11/20").Nodes(0).FullPath)
+
+        ' A line that can't be read (問 not a number) ends the import with its error; none of it
+        ' is stored.
+        File.WriteAllLines(sCsv, {File.ReadLines(sCsv).First(), _
+            "9,6,2016/11/21 10:30:00,""T004T12"",""2017"",""北斗大学"",""2/25 前期日程"",""理学部"",x,"" "","" "",""T004T12"",""国立"",""北海道"","""",""期末"""}, Text.Encoding.Default)
+        Using ans As New ModalAnswerer(FileOK)
+            f.MenuTHistoryInp.PerformClick()
+            Assert.Equal("13:Conversion from string ""x"" to type 'Integer' is not valid.", ans.Shown.Last())
+        End Using
+        Assert.Equal("3", Index(sDb, "SELECT MAX(TestKey) FROM TestLogIndex"))
     End Sub
 
     <Fact>
