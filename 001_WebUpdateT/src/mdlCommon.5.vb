@@ -20,7 +20,7 @@ Partial Module mdlCommon
             '****************
             '   Public変数
             '****************
-            sMyData = CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\LANRILOR\XAM2017", "UseProxy", ""))
+            sMyData = "" & CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\LANRILOR\XAM2017", "UseProxy", ""))
             ' IIf evaluates both branches, so ToLower runs even when the condition is False. An
             ' empty value gives False; otherwise only "true", in any letter case, gives True.
             pb_bUseProxy = IIf(sMyData <> "", "true" = sMyData.ToLower(), False)
