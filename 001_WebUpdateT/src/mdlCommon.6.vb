@@ -77,8 +77,8 @@ Partial Module mdlCommon
 
         Try
 
-            ' Starts as True and is set False only by a missing data folder. Callers read it after
-            ' this Sub returns.
+            ' Starts as True and is set False by a missing data folder or a failed machine-level
+            ' save. Callers read it after this Sub returns.
             pb_bConfigWriteSuccess = True
 
             ' Data folders and proxy settings are written only when the folder controls exist and
@@ -252,6 +252,7 @@ Partial Module mdlCommon
 
                 If bRetc = False Then
                     MsgBox("設定内容を保存できませんでした", MsgBoxStyle.Exclamation, MSGTTL_ERR)
+                    pb_bConfigWriteSuccess = False
 
                 End If
 
@@ -432,7 +433,7 @@ Partial Module mdlCommon
     ''' </summary>
     Public Function SetRegValue(ByVal sName As String, ByVal sValue As String) As Boolean
 
-        Dim RegKey As Microsoft.Win32.RegistryKey
+        Dim RegKey As Microsoft.Win32.RegistryKey = Nothing
 
         SetRegValue = True
 
@@ -447,9 +448,11 @@ Partial Module mdlCommon
             RegKey.Close()
 
         Catch ex As System.Exception
-            ' The key is not closed when SetValue throws, because Close is skipped.
+            ' The key is closed in Finally when SetValue throws.
             SetRegValue = False
 
+        Finally
+            If RegKey IsNot Nothing Then RegKey.Close()
         End Try
 
     End Function
