@@ -79,6 +79,7 @@ Public Class frmInitSetUp
                                     ' This waits for the uninstaller to finish before its registry
                                     ' key is removed.
                                     .WaitForExit()
+                                    .Close()
                                 End With
 
                                 With New Process
