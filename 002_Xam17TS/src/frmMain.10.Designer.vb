@@ -133,7 +133,7 @@ Partial Public Class frmMain
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtMemo.BackColor = System.Drawing.Color.White
-        Me.txtMemo.Location = New System.Drawing.Point(8, pv_ciColumnKensakuJoken)
+        Me.txtMemo.Location = New System.Drawing.Point(8, 26)
         Me.txtMemo.Margin = New System.Windows.Forms.Padding(2)
         Me.txtMemo.MaxLength = 5000
         Me.txtMemo.Multiline = True
