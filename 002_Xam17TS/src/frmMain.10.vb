@@ -113,8 +113,7 @@ Partial Public Class frmMain
 				'************************************************
 				strExeFileName = Application.StartupPath & "\getdnfwv.cmd"
 
-				myProcess = System.Diagnostics.Process.Start(strExeFileName, ">> """ & strOutFileName & """")
-				myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+				myProcess = System.Diagnostics.Process.Start(New ProcessStartInfo(strExeFileName, ">> """ & strOutFileName & """") With {.WindowStyle = ProcessWindowStyle.Hidden})
 				' The form waits for the script to exit so its output is complete before the next
 				' section appends. Without this, sections could interleave.
 				myProcess.WaitForExit()
@@ -124,8 +123,7 @@ Partial Public Class frmMain
 				'************************************************
 				strExeFileName = Application.StartupPath & "\getiev.cmd"
 
-				myProcess = System.Diagnostics.Process.Start(strExeFileName, ">> """ & strOutFileName & """")
-				myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+				myProcess = System.Diagnostics.Process.Start(New ProcessStartInfo(strExeFileName, ">> """ & strOutFileName & """") With {.WindowStyle = ProcessWindowStyle.Hidden})
 				myProcess.WaitForExit()
 
 				'************************************************
@@ -227,8 +225,7 @@ Partial Public Class frmMain
 					strExeFileName = Application.StartupPath & "\getreg.cmd"
 				End If
 
-				myProcess = System.Diagnostics.Process.Start(strExeFileName, ">> """ & strOutFileName & """")
-				myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+				myProcess = System.Diagnostics.Process.Start(New ProcessStartInfo(strExeFileName, ">> """ & strOutFileName & """") With {.WindowStyle = ProcessWindowStyle.Hidden})
 				myProcess.WaitForExit()
 				' The wait cursor is also reset in both Catch blocks, so it never stays on after a
 				' failure.
@@ -277,19 +274,21 @@ Partial Public Class frmMain
 	End Sub
 	'--------------------------------------------------------------------------------
 	Private Sub MenuHUserKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHUserKey.Click
-		Dim obj As New frmUsrRegist
-		Try
-			obj.ShowDialog()
-			' This runs however the dialog was closed, so the subject code is read again even
-			' after a cancel.
-			Set_SubjectCode()
-		Catch ex As Exception
-			MessageBox.Show("(MenuHUserKey_Click)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
-		End Try
+		Using obj As New frmUsrRegist
+			Try
+				obj.ShowDialog()
+				' This runs however the dialog was closed, so the subject code is read again even
+				' after a cancel.
+				Set_SubjectCode()
+			Catch ex As Exception
+				MessageBox.Show("(MenuHUserKey_Click)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
+			End Try
+		End Using
 	End Sub
 	Private Sub MenuHVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHVersion.Click
-		Dim obj As New frmVersion
-		obj.ShowDialog()
+		Using obj As New frmVersion
+			obj.ShowDialog()
+		End Using
 	End Sub
 
 	Private Sub DelFocus()
@@ -348,8 +347,10 @@ Partial Public Class frmMain
 				objAlertMakeTestWiz.ShowDialog()
 
 				If Not (objAlertMakeTestWiz.IsMakeTest()) Then
+					objAlertMakeTestWiz.Dispose()
 					Exit Sub
 				End If
+				objAlertMakeTestWiz.Dispose()
 			ElseIf (iChk >= 100) Then
 				MsgBox("一度に100問以上のテスト作成はできません。" & vbCrLf & _
 						"テスト作成の問題数を減らしてください。", MsgBoxStyle.Exclamation, "エラー")
@@ -376,6 +377,7 @@ Partial Public Class frmMain
 			End If
 		Next
 		objMakeTestWiz.ShowDialog()
+		objMakeTestWiz.Dispose()
 
 		'Set_HistoryTreeを呼ぶとどうやっても、dgWelVerSeparator関数が再設定され、
 		'作成された問題紐付けがおかしくなるため、テストを作成した際だけ
@@ -401,18 +403,19 @@ Partial Public Class frmMain
 
 			'ダイアログ表示確認
 			If strctMySubject.bShowDialogTrayClear = True Then
-				Dim dlg As New frmAlertTrayClear()
-				dlg.ShowDialog(Me)
+				Using dlg As New frmAlertTrayClear()
+					dlg.ShowDialog(Me)
 
-				'今後表示しないにチェックが入っていた場合、レジストリに値を設定する
-				If dlg.IsDontCare Then
-					strctMySubject.bShowDialogTrayClear = False
-					SetRegValue("ShowDialogTrayClear", "0")
-				End If
+					'今後表示しないにチェックが入っていた場合、レジストリに値を設定する
+					If dlg.IsDontCare Then
+						strctMySubject.bShowDialogTrayClear = False
+						SetRegValue("ShowDialogTrayClear", "0")
+					End If
 
-				If Not dlg.IsClearYes() Then
-					Exit Sub
-				End If
+					If Not dlg.IsClearYes() Then
+						Exit Sub
+					End If
+				End Using
 			End If
 
 			'データグリッドの初期化
