@@ -103,7 +103,7 @@ Partial Public Class frmMain
         Me.btnPreviewControl.Location = New System.Drawing.Point(0, 157)
         Me.btnPreviewControl.Margin = New System.Windows.Forms.Padding(0)
         Me.btnPreviewControl.Name = "btnPreviewControl"
-        Me.btnPreviewControl.Size = New System.Drawing.Size(pv_ciColumnDaimonID, 50)
+        Me.btnPreviewControl.Size = New System.Drawing.Size(10, 50)
         Me.btnPreviewControl.TabIndex = 0
         Me.btnPreviewControl.UseVisualStyleBackColor = False
         '
