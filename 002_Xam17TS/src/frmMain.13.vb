@@ -413,6 +413,7 @@ EXIT_PROC:
 
 EXIT_PROC:
         Catch exc As Exception
+            bRet = False
             MessageBox.Show("(DispFile)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
         End Try
         ' This runs after both normal and failed paths, so the wait cursor never stays on the
