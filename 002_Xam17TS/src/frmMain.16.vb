@@ -47,6 +47,7 @@ Partial Public Class frmMain
             MessageBox.Show("指定されたファイルが存在しません。" & vbCrLf & _
                     "File Name :" & sTempFileName, "エラー", _
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
         End If
 
 
@@ -358,7 +359,7 @@ Partial Public Class frmMain
             DispWpFile_C = False
         End If
         ' Clears what the copies left on the clipboard; runs on every path except the
-        ' existence-check return.
+        ' existence-check return and the early return when the template is missing.
         System.Windows.Forms.Clipboard.Clear()
     End Function
 #End Region
