@@ -14,7 +14,7 @@ Partial Public Class frmMain
     'テキストファイルの表示
     Private Function DispTxtFile(ByRef DataGrid As DataGridExLib.clsDataGridEx, Optional ByVal bExistCheck As Boolean = False) As Boolean
 
-        ' The result is False only in check mode when the file is missing. It is True in every
+        ' The result is False in check mode when the file is missing, or when the file cannot be opened. It is True in every
         ' other case, including after an exception.
         DispTxtFile = True
 
@@ -54,11 +54,14 @@ Partial Public Class frmMain
             End If
 
             If bExistCheck = False Then
-                ' Errors from Process.Start are ignored here, so the function still returns True.
+                ' Errors from Process.Start are shown, and the function then returns False.
                 Try
                     '閲覧するファイルを関連付けされているアプリケーションで開く
                     System.Diagnostics.Process.Start(sMsg)
                 Catch ex As Exception
+                    Cursor = Cursors.Default
+                    DispTxtFile = False
+                    MessageBox.Show("(DispTxtFile)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
                 End Try
             End If
 
@@ -105,6 +108,8 @@ Partial Public Class frmMain
                     sInfo = "https://www.vendor.example/user/app/info.php?" & "fid=" & sFID & "&" & "k=" & EncryptKey(Format(Now, "yyyyMMddHHmmss") & strctMySubject.sSerialKey)
                     System.Diagnostics.Process.Start(sInfo)
                 Catch ex As Exception
+                    Cursor = Cursors.Default
+                    MessageBox.Show("(DispFileInfo)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
                 End Try
             End If
 
@@ -471,6 +476,7 @@ Partial Public Class frmMain
         Try
             ' The drag source is taken from pv_sWhichDragFrom, not from the dropped data.
             If pv_sWhichDragFrom = "Result" Then
+                pv_sWhichDragFrom = ""
                 '検索結果エリアから和訳エリアにドラッグした場合
 
                 'ドロップされたデータ(dgに直接ドロップしたらインデックス番号がドロップ
