@@ -120,6 +120,9 @@ Partial Public Class frmMain
         Catch Ex As Exception
             'マウスカーソルを元に戻す
             Me.Cursor = Cursors.Default
+            dgResult.Enabled = True
+            'フォームのコントロールを制御させる
+            Call EnabledFormControl(True)
             MessageBox.Show("(btnAllChecked_Click)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
         End Try
     End Sub
@@ -578,7 +581,7 @@ Partial Public Class frmMain
             ' A non-empty return string from GetAllHistory means failure, and the tree is left
             ' cleared.
             If sRet <> vbNullString Then
-                MessageBox.Show("(SetHistoryTree)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("(SetHistoryTree)エラー番号：" & sRet & vbCrLf & sDataBase, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
 
