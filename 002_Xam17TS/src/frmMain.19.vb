@@ -325,6 +325,7 @@ Partial Public Class frmMain
 
         Try
             sSelNode = pv_sTvFullPath
+            If IsNothing(pv_TvnSelectedNode) Then Exit Try
 
             nodeLevel = GetNodeLevel(sSelNode)
             Select Case nodeLevel
@@ -597,12 +598,15 @@ Partial Public Class frmMain
         Dim nodeLevel1 As System.Windows.Forms.TreeNode
         Dim nodeLevel2 As System.Windows.Forms.TreeNode
         Dim iNode1Count As Integer, iNode2Count As Integer
+        Dim i0 As Integer, i1 As Integer
 
         Try
             ' Removes set nodes that have no problem nodes, then roots with no set nodes left.
-            For Each nodeLevel0 In tvHistory.Nodes
+            For i0 = tvHistory.Nodes.Count - 1 To 0 Step -1
+                nodeLevel0 = tvHistory.Nodes(i0)
                 iNode1Count = 0
-                For Each nodeLevel1 In nodeLevel0.Nodes
+                For i1 = nodeLevel0.Nodes.Count - 1 To 0 Step -1
+                    nodeLevel1 = nodeLevel0.Nodes(i1)
                     iNode2Count = 0
                     For Each nodeLevel2 In nodeLevel1.Nodes
                         iNode2Count = iNode2Count + 1
@@ -612,11 +616,11 @@ Partial Public Class frmMain
                     Else
                         iNode1Count = iNode1Count + 1
                     End If
-                Next nodeLevel1
+                Next i1
                 If iNode1Count = 0 Then
                     nodeLevel0.Remove()
                 End If
-            Next nodeLevel0
+            Next i0
 
         Catch ex As Exception
             MessageBox.Show("frmMain:TreeViewReset：" & Err.Number & vbCrLf & Err.Description, "Error", _
