@@ -383,10 +383,10 @@ Partial Public Class frmMain
                         sp = 0
                         ep = 0
                         ReDim Phrase(2)
-                        ' The leading term is the text between "-" and the first space. It can
+                        ' The leading term is the text between "-" and the first space or quote. It can
                         ' hold no quote, so the first IndexOf in the loop lands on the opening
                         ' quote of phrase one.
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
                         For i = 0 To UBound(Phrase)
                             sp = FreeWord.IndexOf(Chr(34), sp)
                             ep = FreeWord.IndexOf(Chr(34), sp + 1)
@@ -406,7 +406,7 @@ Partial Public Class frmMain
                         sp = 0
                         ep = 0
                         ReDim Phrase(2)
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
                         For i = 0 To UBound(Phrase)
                             sp = FreeWord.IndexOf(Chr(34), sp)
                             ep = FreeWord.IndexOf(Chr(34), sp + 1)
@@ -426,7 +426,7 @@ Partial Public Class frmMain
                         sp = 0
                         ep = 0
                         ReDim Phrase(2)
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
                         For i = 0 To UBound(Phrase)
                             sp = FreeWord.IndexOf(Chr(34), sp)
                             ep = FreeWord.IndexOf(Chr(34), sp + 1)
@@ -446,7 +446,7 @@ Partial Public Class frmMain
                         sp = 0
                         ep = 0
                         ReDim Phrase(2)
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
                         For i = 0 To UBound(Phrase)
                             sp = FreeWord.IndexOf(Chr(34), sp)
                             ep = FreeWord.IndexOf(Chr(34), sp + 1)
@@ -466,7 +466,7 @@ Partial Public Class frmMain
                         sp = 0
                         ep = 0
                         ReDim Phrase(1)
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
                         For i = 0 To UBound(Phrase)
                             sp = FreeWord.IndexOf(Chr(34), sp)
                             ep = FreeWord.IndexOf(Chr(34), sp + 1)
@@ -485,7 +485,7 @@ Partial Public Class frmMain
                         sp = 0
                         ep = 0
                         ReDim Phrase(1)
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
                         For i = 0 To UBound(Phrase)
                             sp = FreeWord.IndexOf(Chr(34), sp)
                             ep = FreeWord.IndexOf(Chr(34), sp + 1)
@@ -503,7 +503,8 @@ Partial Public Class frmMain
                         Dim ep As Integer
                         sp = 0
                         ep = 0
-                        HATEName = FreeWord.Substring(1, FreeWord.IndexOf(" ") - 1)
+                        HATEName = FreeWord.Substring(1, FreeWord.IndexOfAny(New Char() {" "c, Chr(34)}) - 1)
+                        SplitStr = Split("-" & HATEName & " " & FreeWord.Substring(HATEName.Length + 1).Trim(), " ", -1, CompareMethod.Text)
 
                         FreeWord = ""
                         ' Starting at 1 drops element 0, the "-term" token, and leaves only the

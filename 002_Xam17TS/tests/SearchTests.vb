@@ -190,6 +190,11 @@ Public Class SearchTests
             Assert.Equal("全レコード >問題文 [" & c(0) & "]", Trail())
             Assert.Contains(c(0), f.cboFreeWord.Items.Cast(Of String)())
         Next
+        ' The word left out may stand right before its phrase.
+        Press(f.btnClearJoken)
+        f.cboFreeWord.Text = "-震源""地震"""
+        Press(f.btnGo)
+        Assert.Equal("T003011", Rows())
         f.cboFreeWord.Text = """地震"
         Press(f.btnGo)
         Assert.Equal("検索文字列を確認してください。", ans.Shown.Single())
