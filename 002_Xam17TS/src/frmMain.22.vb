@@ -160,6 +160,7 @@ Partial Public Class frmMain
 		Catch ex As Exception
 			sErrNum = Err.Number
 			sErrMsg = Err.Description
+			cnn.Close()
 			Set_KeyDate = sErrNum
 		End Try
 	End Function
@@ -209,6 +210,7 @@ Partial Public Class frmMain
 		Catch ex As Exception
 			sErrNum = Err.Number
 			sErrMsg = Err.Description
+			cnn.Close()
 			Set_KeyIndex = sErrNum
 		End Try
 	End Function
@@ -327,6 +329,7 @@ Partial Public Class frmMain
 		Catch ex As Exception
 			sErrNum = Err.Number
 			sErrMsg = Err.Description
+			cnn.Close()
 			Del_KeyIndex = sErrNum
 		End Try
 	End Function
