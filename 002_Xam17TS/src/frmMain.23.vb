@@ -43,6 +43,7 @@ Partial Public Class frmMain
             Return intRowcount
         Catch eX As Exception
             Me.Cursor = Cursors.Default
+            MessageBox.Show("(JKTerm)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
         End Try
     End Function
 
