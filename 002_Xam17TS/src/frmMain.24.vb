@@ -177,6 +177,8 @@ Partial Public Class frmMain
             End With
         Catch ex As Exception
             MessageBox.Show("frmMain:SetColorSearchTree：" & Err.Number & ControlChars.CrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
 
@@ -273,6 +275,8 @@ Partial Public Class frmMain
             ResizeSearchTree()
         Catch ex As Exception
             MessageBox.Show("frmMain:AddSearchTree：" & Err.Number & ControlChars.CrLf & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
 
@@ -430,6 +434,8 @@ Partial Public Class frmMain
                 Next i
             End With
         Catch ex As Exception
+        Finally
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
 
