@@ -299,9 +299,14 @@ Partial Public Class frmMain
             ' Appending "" turns a DBNull hint into an empty string, which is then treated as no
             ' hint.
             strHint = GetDataTable(strSQL).Rows(0).Item(0) & ""
-            ' An empty hint leaves the tooltip as it was; MouseLeave clears it.
+            ' An empty hint clears the tooltip, so no earlier hint stays on the list.
             If strHint <> "" Then
                 Call ToolTipBunrui.SetToolTip(lboxJKDaibunrui, strHint)
+            Else
+                With ToolTipBunrui
+                    Call .SetToolTip(lboxJKDaibunrui, "")
+                    Call .Hide(lboxJKDaibunrui)
+                End With
             End If
         End If
 
