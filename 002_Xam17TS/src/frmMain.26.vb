@@ -341,17 +341,21 @@ Partial Public Class frmMain
             Dim vString As String = DirectCast(sender, ListBox).Items(e.Index).ToString()
 
             If e.Index < nSakuinBold Then
-                e.Graphics.DrawString(vString, _
-                                      New Font(e.Font.FontFamily, e.Font.Size, FontStyle.Bold), _
-                                      New SolidBrush(e.ForeColor), _
-                                      e.Bounds.X, _
-                                      e.Bounds.Y)
+                Using oFont As New Font(e.Font.FontFamily, e.Font.Size, FontStyle.Bold), oBrush As New SolidBrush(e.ForeColor)
+                    e.Graphics.DrawString(vString, _
+                                          oFont, _
+                                          oBrush, _
+                                          e.Bounds.X, _
+                                          e.Bounds.Y)
+                End Using
             Else
-                e.Graphics.DrawString(vString, _
-                                      e.Font, _
-                                      New SolidBrush(e.ForeColor), _
-                                      e.Bounds.X, _
-                                      e.Bounds.Y)
+                Using oBrush As New SolidBrush(e.ForeColor)
+                    e.Graphics.DrawString(vString, _
+                                          e.Font, _
+                                          oBrush, _
+                                          e.Bounds.X, _
+                                          e.Bounds.Y)
+                End Using
             End If
         End If
         e.DrawFocusRectangle()
@@ -437,6 +441,8 @@ Partial Public Class frmMain
 
         Catch oExcept As Exception
             sErrCd = Err.Number
+        Finally
+            Con.Dispose()
         End Try
 
         ' Returns "" on success and the error number as text on failure. No message is shown here;
@@ -582,11 +588,13 @@ Partial Public Class frmMain
                 End Select
             End If
 
-            e.Graphics.DrawString(vString, _
-                                    e.Font, _
-                                    New SolidBrush(e.ForeColor), _
-                                    e.Bounds.X, _
-                                    e.Bounds.Y)
+            Using oBrush As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(vString, _
+                                        e.Font, _
+                                        oBrush, _
+                                        e.Bounds.X, _
+                                        e.Bounds.Y)
+            End Using
         End If
         e.DrawFocusRectangle()
     End Sub
