@@ -35,6 +35,7 @@ Partial Public Class frmMain
             strctMySubject.bShowDialogDocOpened = False
             SetRegValue("ShowDialogDocOpened", "0")
         End If
+        AdfDocOpened.Dispose()
     End Sub
 
 #Region " ファイルを開く "
