@@ -647,6 +647,8 @@ Partial Public Class frmMain
             oc.ExecuteNonQuery()
             oSqlcon.Close()
         Catch ex As Exception
+        Finally
+            oSqlcon.Dispose()
         End Try
     End Sub
 #End Region
