@@ -70,6 +70,8 @@ Partial Public Class frmMain
             sw.Close()
         Catch ex
             ExportResult = Err.Number & ":" & Err.Description
+        Finally
+            If Not sw Is Nothing Then sw.Close()
         End Try
 	End Function
 	Private Sub MenuTHistoryExp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuTHistoryExp.Click
