@@ -112,15 +112,15 @@ Partial Public Class frmMain
             SetColorSearchTree(pb_iSearchTreeIndex)
             '--- 処理中を解除する
             Cursor = Cursors.Default
-            ' Reached only when nothing throws. If any step throws, the Catch only resets the
-            ' cursor and the function ends without Return, giving the Integer default 0. The
-            ' caller then rolls back the SQL history as for an empty result, and no message is
-            ' shown.
+            ' Reached only when nothing throws. If any step throws, the Catch resets the cursor,
+            ' shows the error message, and the function ends without Return, giving the Integer
+            ' default 0. The caller then rolls back the SQL history as for an empty result.
             Return ret
 
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -391,6 +391,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -550,6 +551,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -656,6 +658,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -772,6 +775,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -879,6 +883,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -995,6 +1000,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -1097,6 +1103,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -1208,6 +1215,7 @@ Partial Public Class frmMain
         Catch expception As Exception
             '--- 処理中を解除する
             Cursor = Cursors.Default
+            MessageBox.Show(expception.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
