@@ -569,7 +569,9 @@ Public Class frmMakeTestWiz
                     IsAppendSeparator(strctMySubject.sInitTempDir) & pv_csLayout_ETC
             End If
 
+            Dim oldImage As Image = pBoxFormat.Image
             pBoxFormat.Image = Image.FromFile(pv_sFileName)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         Catch ex As Exception
             MessageBox.Show("(lboxSelectFormat_SelectedIndexChanged)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
         End Try
@@ -698,6 +700,7 @@ Public Class frmMakeTestWiz
                 CreateObjectTaro(oWordDoc)
                 oWordDoc.Documents.Open(strtmplDoc)
             End If
+            bCriticalErr = True
             ' Alternating mode fills the bar to 50 with questions and then to 100 with answers.
             ProgressBar1.Value = 3
             '***ここからはドキュメント作成するモードごとに異なる*****
@@ -711,6 +714,8 @@ Public Class frmMakeTestWiz
                         Cursor.Current = bytCursol
                         MessageBox.Show("ドキュメントファイルが存在しません。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ProgressBar1.Value = 0
+                        oWordDoc.Documents.Close()
+                        oWordDoc.Application.Quit()
                         Exit Sub
                     Else
                         'ファイル存在チェック
@@ -719,6 +724,8 @@ Public Class frmMakeTestWiz
                             Cursor.Current = bytCursol
                             MessageBox.Show("ドキュメントファイルが存在しません。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             ProgressBar1.Value = 0
+                            oWordDoc.Documents.Close()
+                            oWordDoc.Application.Quit()
                             Exit Sub
                         End If
                     End If
@@ -770,6 +777,8 @@ Public Class frmMakeTestWiz
                         Cursor.Current = bytCursol
                         MessageBox.Show("ドキュメントファイルが存在しません。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ProgressBar1.Value = 0
+                        oWordDoc.Documents.Close()
+                        oWordDoc.Application.Quit()
                         Exit Sub
                     Else
                         'ファイル存在チェック
@@ -778,6 +787,8 @@ Public Class frmMakeTestWiz
                             Cursor.Current = bytCursol
                             MessageBox.Show("ドキュメントファイルが存在しません。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             ProgressBar1.Value = 0
+                            oWordDoc.Documents.Close()
+                            oWordDoc.Application.Quit()
                             Exit Sub
                         End If
                     End If
@@ -822,6 +833,8 @@ Public Class frmMakeTestWiz
                         Cursor.Current = bytCursol
                         MessageBox.Show("ドキュメントファイルが存在しません。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ProgressBar1.Value = 0
+                        oWordDoc.Documents.Close()
+                        oWordDoc.Application.Quit()
                         Exit Sub
                     Else
                         'ファイル存在チェック
@@ -830,6 +843,8 @@ Public Class frmMakeTestWiz
                             Cursor.Current = bytCursol
                             MessageBox.Show("ドキュメントファイルが存在しません。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             ProgressBar1.Value = 0
+                            oWordDoc.Documents.Close()
+                            oWordDoc.Application.Quit()
                             Exit Sub
                         End If
                     End If
@@ -878,6 +893,7 @@ Public Class frmMakeTestWiz
             Else
                 oWordDoc.TaroLibrary.JumpStart()
             End If
+            bCriticalErr = False
 
             ProgressBar1.Value = 0
             btnMakeTest.Cursor = Cursors.Hand
@@ -1385,7 +1401,7 @@ Public Class frmMakeTestWiz
     ''' <summary>
     ''' Writes one history record per grid row in grid order. All rows share one new test ID, and
     ''' each row gets its own key. Returns "" on success or an error code, with sErrMsg holding the
-    ''' text. Only the last row's AddTestLogIndex result is returned.
+    ''' text. The first failing AddTestLogIndex result is returned and later rows are skipped.
     ''' </summary>
     Private Function AddHistoryTable(ByRef sErrMsg As String) As String
         Dim sTestID As String = ""
@@ -1451,9 +1467,12 @@ Public Class frmMakeTestWiz
                     iTestKey += 1                                                                  'increment it
 
                     sTestID = AddTestLogIndex(tmpHistoryIndex, sErrMsg)
+                    If sTestID <> "" Then Exit For
                 End With
             Next i
         Catch ex As Exception
+            sTestID = CStr(Err.Number)
+            sErrMsg = Err.Description
             MessageBox.Show("(AddHistoryTable)エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
         End Try
         AddHistoryTable = sTestID
