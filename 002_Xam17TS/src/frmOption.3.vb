@@ -39,7 +39,8 @@ Partial Public Class frmOption
         chkUpdate2005.Enabled = False
         chkUpdate2004.Checked = False
         chkUpdate2004.Enabled = False
-        ' Setting Checked here can fire chk2005_CheckedChanged, which sets pb_bChangeConfigFlag.
+        ' Setting Checked here can fire chk2005_CheckedChanged, which sets pb_bChangeConfigFlag, so
+        ' the flags are cleared again below.
         chk2005.Checked = False
         chk2005.Enabled = False
         chk2004.Checked = False
@@ -52,6 +53,8 @@ Partial Public Class frmOption
         chk2001.Enabled = False
         chk2000.Checked = False
         chk2000.Enabled = False
+        pb_bChangeConfigFlag = False
+        pb_bChangeConfigFlag2 = False
 
         ' LCase makes the level check case-insensitive. "Normal" users cannot edit folders,
         ' per-year update choices or the proxy.
