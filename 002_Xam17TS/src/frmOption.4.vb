@@ -36,9 +36,9 @@ Partial Public Class frmOption
 
         Dim mouseP As New Point(e.X, e.Y)
 
-        ' Once a position has been recorded, every move over an item sets the tooltip text again.
-        ' Only the first move takes the other branch.
-        If Not mouseTipsPoint.IsEmpty Then
+        ' The first move sets the tooltip text and records the position. Later moves set it again
+        ' only when the pointer reaches a different item.
+        If mouseTipsPoint.IsEmpty Then
             '前の位置が記録されているか調べる
             Dim list As ListBox = CType(sender, ListBox)
             Dim idx As Integer = list.IndexFromPoint(mouseP)
@@ -48,6 +48,7 @@ Partial Public Class frmOption
                     Console.WriteLine("SetToolTip [" & lboxSelectFormat.Items.Item(idx) & "]")
                 End With
             End If
+            mouseTipsPoint = mouseP
         Else
             Dim list As ListBox = CType(sender, ListBox)
 
@@ -76,7 +77,7 @@ Partial Public Class frmOption
                 Dim list As ListBox = CType(sender, ListBox)
 
                 'どのアイテムを選択したか調べる
-                Dim idx As Integer = list.IndexFromPoint(e.X, e.Y)
+                Dim idx As Integer = list.IndexFromPoint(mouseDownPoint)
                 ' A press on empty space below the last item gives no file to drag.
                 If idx < 0 Then
                     Return
@@ -266,9 +267,8 @@ Partial Public Class frmOption
                     ' Exit Sub ends the whole loop and skips the rescan. Files copied so far stay
                     ' in place.
                     If Not File.Exists(strFileName) Then Exit Sub
-                    ' The case-sensitive match sends ".DOT" or a wrong-type file to Case Else,
-                    ' which also exits without a rescan.
-                    Select Case IO.Path.GetExtension(strFileName)
+                    ' A wrong-type file goes to Case Else, which also exits without a rescan.
+                    Select Case IO.Path.GetExtension(strFileName).ToLowerInvariant()
                         Case ".dot", ".dotx"
                             If rdoWord.Checked Then
                                 Try
