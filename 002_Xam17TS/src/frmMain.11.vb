@@ -88,9 +88,7 @@ Partial Public Class frmMain
                 Me.txtBunrui3.Text = dw(7) & ""
                 Me.txtBunrui4.Text = dw(8) & ""
                 Me.txtBunrui5.Text = dw(9) & ""
-                ' The constant is 10, which is the position of BunruiIndex_5.BunruiName in the
-                ' SELECT list. Changing it for the grid also moves the field read here.
-                Me.txtBunrui6.Text = dw(pv_ciColumnDaimonID) & ""
+                Me.txtBunrui6.Text = dw(10) & ""
                 Me.txtBunrui7.Text = dw(11) & ""
                 Me.txtBunrui8.Text = dw(12) & ""
                 Me.txtMemo.Text = Trim(dw(13) & "")

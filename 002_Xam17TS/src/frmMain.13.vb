@@ -28,7 +28,7 @@ Partial Public Class frmMain
     'Ｗｅｌ用データグリッドを初期設定
     '----------------------------------------------------------------------------------------------------
     Private Sub SetDataGrid2()
-        ' The upper bound 26 matches pv_ciColumnKensakuJoken, giving 27 widths.
+        ' The upper bound 26 gives 27 widths.
         ' pb_sMappingNameTbl1 must have no more entries than that, or iaColWid(iRow) throws in the
         ' loop and only the message is shown.
         Dim iaColWid(26) As Integer
@@ -50,7 +50,7 @@ Partial Public Class frmMain
         ' Columns 10 to 26 get width 0. They stay bound, so each row still carries the values read
         ' later, such as the daimon ID, the column 22 file name and the file ID, but they are not
         ' visible.
-        iaColWid(pv_ciColumnDaimonID) = 0
+        iaColWid(10) = 0
         iaColWid(11) = 0
         iaColWid(12) = 0
         iaColWid(13) = 0
@@ -65,8 +65,8 @@ Partial Public Class frmMain
         iaColWid(22) = 0
         iaColWid(23) = 0
         iaColWid(24) = 0
-        iaColWid(pv_ciColumnFileID) = 0
-        iaColWid(pv_ciColumnKensakuJoken) = 0
+        iaColWid(25) = 0
+        iaColWid(26) = 0
         dsDS = New DataSet("ts_Wel")
         Try
             With dgWel

@@ -50,8 +50,8 @@ Partial Public Class frmMain
                 ' sData(26), so t_Wel must have exactly 27 columns in this order. Slot 0 of sData
                 ' is never filled or used.
                 tblTray.Rows.Add(True _
-                    , sData(1), sData(2), sData(3), sData(4), sData(5), sData(6), sData(7), sData(8), sData(9), sData(pv_ciColumnDaimonID), sData(11) _
-                    , sData(12), sData(13), sData(14), sData(15), sData(16), sData(17), sData(18), sData(19), sData(20), sData(21), sData(22), sData(23), sData(24), sData(pv_ciColumnFileID), sData(pv_ciColumnKensakuJoken))
+                    , sData(1), sData(2), sData(3), sData(4), sData(5), sData(6), sData(7), sData(8), sData(9), sData(10), sData(11) _
+                    , sData(12), sData(13), sData(14), sData(15), sData(16), sData(17), sData(18), sData(19), sData(20), sData(21), sData(22), sData(23), sData(24), sData(25), sData(26))
                 ' The rebind uses the fixed table name t_Wel, so dgWel.DataMember must refer to
                 ' that table.
                 dgWel.SetDataBinding(dsWel, "t_Wel")

@@ -370,8 +370,7 @@ Partial Public Class frmMain
                             With dtWork.Rows
                                 ' Argument order must match the columns of dgWel's table. The
                                 ' DaimonID lands at index 10, the FileID at 25 and the search
-                                ' conditions at 26, the positions named by pv_ciColumnDaimonID,
-                                ' pv_ciColumnFileID and pv_ciColumnKensakuJoken.
+                                ' conditions at 26.
                                 .Add(True, "", his.sHenshu, his.sKaitou, _
                                      his.sNendoCode, his.sKousyuName, his.sPrefName, his.sDaigakumei, _
                                      his.sGakubuGakka, his.sNitteiHoushiki, his.iDaimonID, _
@@ -492,7 +491,7 @@ Partial Public Class frmMain
                 Case 0
                     ' Takes the first 10 characters of the path, which callers convert with CDate.
                     ' A shorter path shows the error box and returns "".
-                    sRetValue = sPath.Substring(0, pv_ciColumnDaimonID)
+                    sRetValue = sPath.Substring(0, 10)
                 Case 1
                     iWk1 = sPath.IndexOf("\")
                     iWk2 = sPath.LastIndexOf("\")

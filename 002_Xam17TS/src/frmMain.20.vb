@@ -92,7 +92,7 @@ Partial Public Class frmMain
                 'ストーリーファイルの有無は 検索結果IndexのKaitouArrayにて判定する
 
                 '解説の有無(IndexのKaitouArrayにて判定)
-                strctHis.sKaitou = r_oDR(pv_ciColumnDaimonID) & ""
+                strctHis.sKaitou = r_oDR(10) & ""
 
                 '難易度
                 strctHis.sNannido = r_oDR(11) & ""

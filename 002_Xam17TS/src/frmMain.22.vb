@@ -529,7 +529,7 @@ Partial Public Class frmMain
 		bNendo(13) = chkJKNendo2013.Checked
 		bNendo(12) = chkJKNendo2012.Checked
 		bNendo(11) = chkJKNendo2011.Checked
-		bNendo(pv_ciColumnDaimonID) = chkJKNendo2010.Checked
+		bNendo(10) = chkJKNendo2010.Checked
 		bNendo(9) = chkJKNendo2009.Checked
 		bNendo(8) = chkJKNendo2008.Checked
 		bNendo(7) = chkJKNendo2007.Checked

@@ -275,7 +275,7 @@ Partial Public Class frmMain
         Me.btnDaigakuHi.Location = New System.Drawing.Point(44, 103)
         Me.btnDaigakuHi.Name = "btnDaigakuHi"
         Me.btnDaigakuHi.Size = New System.Drawing.Size(38, 19)
-        Me.btnDaigakuHi.TabIndex = pv_ciColumnKensakuJoken
+        Me.btnDaigakuHi.TabIndex = 26
         Me.btnDaigakuHi.Text = "ひ"
         Me.btnDaigakuHi.UseVisualStyleBackColor = True
         '
@@ -286,7 +286,7 @@ Partial Public Class frmMain
         Me.btnDaigakuHa.Location = New System.Drawing.Point(4, 103)
         Me.btnDaigakuHa.Name = "btnDaigakuHa"
         Me.btnDaigakuHa.Size = New System.Drawing.Size(38, 19)
-        Me.btnDaigakuHa.TabIndex = pv_ciColumnFileID
+        Me.btnDaigakuHa.TabIndex = 25
         Me.btnDaigakuHa.Text = "は"
         Me.btnDaigakuHa.UseVisualStyleBackColor = True
         '
@@ -451,7 +451,7 @@ Partial Public Class frmMain
         Me.btnDaigakuSa.Location = New System.Drawing.Point(4, 43)
         Me.btnDaigakuSa.Name = "btnDaigakuSa"
         Me.btnDaigakuSa.Size = New System.Drawing.Size(38, 19)
-        Me.btnDaigakuSa.TabIndex = pv_ciColumnDaimonID
+        Me.btnDaigakuSa.TabIndex = 10
         Me.btnDaigakuSa.Text = "さ"
         Me.btnDaigakuSa.UseVisualStyleBackColor = True
         '
@@ -664,7 +664,7 @@ Partial Public Class frmMain
         Me.lblFreeWord.Cursor = System.Windows.Forms.Cursors.Default
         Me.lblFreeWord.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblFreeWord.ForeColor = System.Drawing.Color.White
-        Me.lblFreeWord.Location = New System.Drawing.Point(pv_ciColumnDaimonID, 12)
+        Me.lblFreeWord.Location = New System.Drawing.Point(10, 12)
         Me.lblFreeWord.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.lblFreeWord.Name = "lblFreeWord"
         Me.lblFreeWord.Size = New System.Drawing.Size(174, 16)

@@ -39,14 +39,14 @@ Partial Public Class frmMain
         Me.Panel2.Margin = New System.Windows.Forms.Padding(0)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(208, 1)
-        Me.Panel2.TabIndex = pv_ciColumnKensakuJoken
+        Me.Panel2.TabIndex = 26
         Me.btnJKKousyuExec.Cursor = System.Windows.Forms.Cursors.Hand
         Me.btnJKKousyuExec.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnJKKousyuExec.Location = New System.Drawing.Point(120, 223)
         Me.btnJKKousyuExec.Margin = New System.Windows.Forms.Padding(2)
         Me.btnJKKousyuExec.Name = "btnJKKousyuExec"
         Me.btnJKKousyuExec.Size = New System.Drawing.Size(76, 22)
-        Me.btnJKKousyuExec.TabIndex = pv_ciColumnFileID
+        Me.btnJKKousyuExec.TabIndex = 25
         Me.btnJKKousyuExec.Text = "実行"
         Me.btnJKKousyuAllOff.Cursor = System.Windows.Forms.Cursors.Hand
         Me.btnJKKousyuAllOff.FlatStyle = System.Windows.Forms.FlatStyle.System
@@ -182,7 +182,7 @@ Partial Public Class frmMain
         Me.chkJKNendo2008.Margin = New System.Windows.Forms.Padding(2)
         Me.chkJKNendo2008.Name = "chkJKNendo2008"
         Me.chkJKNendo2008.Size = New System.Drawing.Size(72, 16)
-        Me.chkJKNendo2008.TabIndex = pv_ciColumnDaimonID
+        Me.chkJKNendo2008.TabIndex = 10
         Me.chkJKNendo2008.Text = "2008年"
         Me.chkJKNendo2007.Cursor = System.Windows.Forms.Cursors.Hand
         Me.chkJKNendo2007.ForeColor = System.Drawing.Color.White
@@ -460,7 +460,7 @@ Partial Public Class frmMain
         Me.chkJKMondaiNaiyouNot.Location = New System.Drawing.Point(24, 377)
         Me.chkJKMondaiNaiyouNot.Name = "chkJKMondaiNaiyouNot"
         Me.chkJKMondaiNaiyouNot.Size = New System.Drawing.Size(72, 16)
-        Me.chkJKMondaiNaiyouNot.TabIndex = pv_ciColumnDaimonID
+        Me.chkJKMondaiNaiyouNot.TabIndex = 10
         Me.chkJKMondaiNaiyouNot.UseVisualStyleBackColor = False
         Me.modeNewKatei.BackColor = System.Drawing.Color.Gray
         Me.modeNewKatei.Controls.Add(Me.lboxJKNewMondai)
@@ -473,7 +473,7 @@ Partial Public Class frmMain
         Me.modeNewKatei.Location = New System.Drawing.Point(4, 70)
         Me.modeNewKatei.Name = "modeNewKatei"
         Me.modeNewKatei.Size = New System.Drawing.Size(208, 406)
-        Me.modeNewKatei.TabIndex = pv_ciColumnDaimonID
+        Me.modeNewKatei.TabIndex = 10
         Me.modeNewKatei.Text = "問題内容"
         Me.lboxJKNewMondai.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.lboxJKNewMondai.Cursor = System.Windows.Forms.Cursors.Hand

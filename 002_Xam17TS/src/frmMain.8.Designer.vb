@@ -579,7 +579,7 @@ Partial Public Class frmMain
         Me.btnTiiki大阪.Location = New System.Drawing.Point(124, 123)
         Me.btnTiiki大阪.Name = "btnTiiki大阪"
         Me.btnTiiki大阪.Size = New System.Drawing.Size(38, 18)
-        Me.btnTiiki大阪.TabIndex = pv_ciColumnKensakuJoken
+        Me.btnTiiki大阪.TabIndex = 26
         Me.btnTiiki大阪.Tag = "54"
         Me.btnTiiki大阪.Text = "大阪"
         Me.btnTiiki大阪.UseVisualStyleBackColor = True
@@ -592,7 +592,7 @@ Partial Public Class frmMain
         Me.btnTiiki京都.Location = New System.Drawing.Point(84, 123)
         Me.btnTiiki京都.Name = "btnTiiki京都"
         Me.btnTiiki京都.Size = New System.Drawing.Size(38, 18)
-        Me.btnTiiki京都.TabIndex = pv_ciColumnFileID
+        Me.btnTiiki京都.TabIndex = 25
         Me.btnTiiki京都.Tag = "53"
         Me.btnTiiki京都.Text = "京都"
         Me.btnTiiki京都.UseVisualStyleBackColor = True
@@ -787,7 +787,7 @@ Partial Public Class frmMain
         Me.btnTiiki埼玉.Location = New System.Drawing.Point(124, 43)
         Me.btnTiiki埼玉.Name = "btnTiiki埼玉"
         Me.btnTiiki埼玉.Size = New System.Drawing.Size(38, 18)
-        Me.btnTiiki埼玉.TabIndex = pv_ciColumnDaimonID
+        Me.btnTiiki埼玉.TabIndex = 10
         Me.btnTiiki埼玉.Tag = "34"
         Me.btnTiiki埼玉.Text = "埼玉"
         Me.btnTiiki埼玉.UseVisualStyleBackColor = True

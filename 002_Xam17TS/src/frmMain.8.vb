@@ -108,9 +108,8 @@ Partial Public Class frmMain
     Me.rdoJKKamoku5.Visible = False
     Me.rdoJKKamoku6.Visible = False
     Me.rdoJKKamoku7.Text = "その他"
-    ' pv_ciColumnDaimonID is used here only as a 10-pixel horizontal offset.
-    Me.rdoJKKamoku1.Left += pv_ciColumnDaimonID
-    Me.rdoJKKamoku2.Left += pv_ciColumnDaimonID
+    Me.rdoJKKamoku1.Left += 10
+    Me.rdoJKKamoku2.Left += 10
     Me.rdoJKKamoku7.Left -= 20
     Me.rdoJKKamoku1.Top += 7
     Me.rdoJKKamoku2.Top += 14
@@ -264,8 +263,7 @@ Partial Public Class frmMain
                     .Filter = sFilter
 
                     ' Picks the highest-numbered non-empty entry of sDataDir, from 17 down to 0.
-                    ' pv_ciColumnDaimonID is 10, so the chain has no gap. sDataDir must hold at
-                    ' least 18 entries, or the index fails and the Catch below reports it.
+                    ' sDataDir must hold at least 18 entries, or the index fails and the Catch below reports it.
                     If strctMySubject.sDataDir(17) <> "" Then
                         sdir = strctMySubject.sDataDir(17)
                     ElseIf strctMySubject.sDataDir(16) <> "" Then
@@ -280,8 +278,8 @@ Partial Public Class frmMain
                         sdir = strctMySubject.sDataDir(12)
                     ElseIf strctMySubject.sDataDir(11) <> "" Then
                         sdir = strctMySubject.sDataDir(11)
-                    ElseIf strctMySubject.sDataDir(pv_ciColumnDaimonID) <> "" Then
-                        sdir = strctMySubject.sDataDir(pv_ciColumnDaimonID)
+                    ElseIf strctMySubject.sDataDir(10) <> "" Then
+                        sdir = strctMySubject.sDataDir(10)
                     ElseIf strctMySubject.sDataDir(9) <> "" Then
                         sdir = strctMySubject.sDataDir(9)
                     ElseIf strctMySubject.sDataDir(8) <> "" Then

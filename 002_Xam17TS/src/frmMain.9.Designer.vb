@@ -77,7 +77,7 @@ Partial Class frmMain
         Me.btnSakuinHi.Location = New System.Drawing.Point(44, 103)
         Me.btnSakuinHi.Name = "btnSakuinHi"
         Me.btnSakuinHi.Size = New System.Drawing.Size(38, 19)
-        Me.btnSakuinHi.TabIndex = pv_ciColumnKensakuJoken
+        Me.btnSakuinHi.TabIndex = 26
         Me.btnSakuinHi.Text = "ひ"
         Me.btnSakuinHi.UseVisualStyleBackColor = True
         '
@@ -88,7 +88,7 @@ Partial Class frmMain
         Me.btnSakuinHa.Location = New System.Drawing.Point(4, 103)
         Me.btnSakuinHa.Name = "btnSakuinHa"
         Me.btnSakuinHa.Size = New System.Drawing.Size(38, 19)
-        Me.btnSakuinHa.TabIndex = pv_ciColumnFileID
+        Me.btnSakuinHa.TabIndex = 25
         Me.btnSakuinHa.Text = "は"
         Me.btnSakuinHa.UseVisualStyleBackColor = True
         '
@@ -253,7 +253,7 @@ Partial Class frmMain
         Me.btnSakuinSa.Location = New System.Drawing.Point(4, 43)
         Me.btnSakuinSa.Name = "btnSakuinSa"
         Me.btnSakuinSa.Size = New System.Drawing.Size(38, 19)
-        Me.btnSakuinSa.TabIndex = pv_ciColumnDaimonID
+        Me.btnSakuinSa.TabIndex = 10
         Me.btnSakuinSa.Text = "さ"
         Me.btnSakuinSa.UseVisualStyleBackColor = True
         '
@@ -635,7 +635,7 @@ Partial Class frmMain
         Me.txtBunruiO3.Name = "txtBunruiO3"
         Me.txtBunruiO3.ReadOnly = True
         Me.txtBunruiO3.Size = New System.Drawing.Size(159, 19)
-        Me.txtBunruiO3.TabIndex = pv_ciColumnKensakuJoken
+        Me.txtBunruiO3.TabIndex = 26
         '
         'txtBunruiO7
         '
@@ -655,7 +655,7 @@ Partial Class frmMain
         Me.txtBunruiO2.Name = "txtBunruiO2"
         Me.txtBunruiO2.ReadOnly = True
         Me.txtBunruiO2.Size = New System.Drawing.Size(159, 19)
-        Me.txtBunruiO2.TabIndex = pv_ciColumnFileID
+        Me.txtBunruiO2.TabIndex = 25
         '
         'txtBunruiO6
         '
@@ -970,7 +970,7 @@ Partial Class frmMain
         Me.lblMdsiBunrui5.Margin = New System.Windows.Forms.Padding(2, 0, 2, 0)
         Me.lblMdsiBunrui5.Name = "lblMdsiBunrui5"
         Me.lblMdsiBunrui5.Size = New System.Drawing.Size(37, 12)
-        Me.lblMdsiBunrui5.TabIndex = pv_ciColumnDaimonID
+        Me.lblMdsiBunrui5.TabIndex = 10
         Me.lblMdsiBunrui5.Text = "分類５"
         '
         'lblMdsiBunrui1

@@ -51,7 +51,7 @@ Partial Public Class frmMain
         sImportString = sImportString & """" & datarow1.Item(8) & ""","
         sImportString = sImportString & """" & datarow1.Item(9) & ""","
         ' This is the 10th field, so it sits under the header "分類１".
-        sImportString = sImportString & """" & datarow1.Item(pv_ciColumnDaimonID) & ""","
+        sImportString = sImportString & """" & datarow1.Item(10) & ""","
         sImportString = sImportString & """" & datarow1.Item(11) & ""","
         sImportString = sImportString & """" & datarow1.Item(12) & ""","
         sImportString = sImportString & """" & datarow1.Item(13) & ""","
