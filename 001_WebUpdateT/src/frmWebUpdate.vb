@@ -284,13 +284,13 @@ Partial Public Class frmWebUpdate
 
 					'ファイルにアクセスコントロールリストを書込む
 
-					Dim fs_secure As System.Security.AccessControl.FileSecurity  '#000526
+					Dim fs_secure As System.Security.AccessControl.FileSecurity
 
 					fs_secure = IO.File.GetAccessControl(sResumeFile)
 
 					'現在のユーザーの FileSystemAccessRuleを作成
 					Dim fs_Access As _
-					System.Security.AccessControl.FileSystemAccessRule '#000526
+					System.Security.AccessControl.FileSystemAccessRule
 					fs_Access = New System.Security.AccessControl.FileSystemAccessRule( _
 					   System.Environment.UserDomainName & "\" & System.Environment.UserName, _
 					   System.Security.AccessControl.FileSystemRights.FullControl, _
@@ -316,13 +316,13 @@ Partial Public Class frmWebUpdate
 			 pb_csMsgTitle_02, MessageBoxButtons.OK, MessageBoxIcon.Information)
 			Try
 				Try
-					Dim fs_secure As System.Security.AccessControl.FileSecurity  '#000526
+					Dim fs_secure As System.Security.AccessControl.FileSecurity
 
 					fs_secure = IO.File.GetAccessControl(pv_sUpdateProgramFile)
 
 					'現在のユーザーの FileSystemAccessRuleを作成
 					Dim fs_Access As _
-					System.Security.AccessControl.FileSystemAccessRule '#000526
+					System.Security.AccessControl.FileSystemAccessRule
 					fs_Access = New System.Security.AccessControl.FileSystemAccessRule( _
 					   System.Environment.UserDomainName & "\" & System.Environment.UserName, _
 					   System.Security.AccessControl.FileSystemRights.FullControl, _
