@@ -357,13 +357,9 @@ Partial Public Class frmMain
                 Exit Sub
 
             Else
-                Try
-                    ' Opens the page with its associated program. A failure to launch is ignored
-                    ' with no message.
-                    System.Diagnostics.Process.Start(strPDF)
-                Catch ex As Exception
-
-                End Try
+                ' Opens the page with its associated program. A failure to launch ends in the
+                ' error message below.
+                System.Diagnostics.Process.Start(strPDF)
             End If
         Catch ex As Exception
             Windows.Forms.MessageBox.Show("(btnGoHelp_Click)" & "エラー番号：" & Err.Number & vbCrLf & Err.Description, "エラー")
