@@ -19,7 +19,7 @@ Partial Public Class frmMain
         Dim iStart As Integer
         Dim iEnd As Integer
 
-        ' Stays True unless no question file is found.
+        ' Stays True unless the template or every question file is missing.
         DispWpFile_C = True
 
         Dim sAraiDaimonNo As String
