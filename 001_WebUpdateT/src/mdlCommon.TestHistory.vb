@@ -393,7 +393,6 @@ Partial Module mdlCommon
                     ' テストキーの取得・設定
                     sTemp = GetMaxTestRenban(iMaxTestKey, sErrMsg)
                     If sTemp <> "" Then
-                        objReader.close()
                         Inport_His_CSV = sTemp
                         Exit Function
                     End If
@@ -405,7 +404,6 @@ Partial Module mdlCommon
                     If iCurrTestID <> strctHisst.iTestID Then
                         sTemp = GetMaxTestID(iMaxTestID, sErrMsg)
                         If sTemp <> "" Then
-                            objReader.close()
                             Inport_His_CSV = sTemp
                             Exit Function
                         End If
@@ -443,9 +441,10 @@ Partial Module mdlCommon
 
         Catch excp As Exception
             sErrMsg = Err.Number & ":" & Err.Description
-            If Not objReader Is Nothing Then objReader.close()
 
             Inport_His_CSV = sErrMsg
+        Finally
+            If Not objReader Is Nothing Then objReader.close()
         End Try
 
     End Function
