@@ -452,7 +452,8 @@ Partial Public Class frmMain
 
             Select Case pv_iActiveGrid
                 Case 0
-                    dtsMainTable.Rows(iRow).Item(20) = sNewValue
+                    ' The sortable grid's row is found through its list, not by the table's row order.
+                    CType(CType(BindingContext(dgResult.DataSource, dgResult.DataMember), CurrencyManager).List(iRow), DataRowView).Item(20) = sNewValue
                     ' The loop does not stop at the first match, so every row of the other grid
                     ' with the same DaimonNo in column 22 gets the new memo.
                     For iRow_Mtb = 0 To dtsMainIndex.Rows.Count - 1

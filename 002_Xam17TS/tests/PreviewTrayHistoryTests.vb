@@ -139,6 +139,26 @@ Public Class PreviewTrayHistoryTests
         Assert.Equal("次回の小テスト", Table(f.dgResult).Rows(Row("T001012"))("メモ"))
     End Sub
 
+    ' The result grid sorted by a click on its 年度 header (2016 first): the memo edited on its first
+    ' row is shown on that question's row.
+    <Fact>
+    Public Sub Memo_OnTheSortedResultGrid_IsShownOnItsQuestion()
+        Dim r As Drawing.Rectangle = f.dgResult.GetCellBounds(0, 4)
+        Raise(f.dgResult, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 3, r.Y - 5, 0))
+        f.dgResult.CurrentRowIndex = 0
+        Application.DoEvents()
+        Dim sDaimonNo As String = f.dgResult(0, 22)
+        Assert.NotEqual(0, Row(sDaimonNo))
+        Raise(f.btnLockMemo, "OnClick")
+        f.txtMemo.Text = "要復習"
+        Using ans As New ModalAnswerer()
+            Raise(f.txtMemo, "OnLostFocus")
+            Assert.Empty(ans.Shown)
+        End Using
+        Assert.Equal("要復習", Table(f.dgResult).Rows(Row(sDaimonNo))("メモ"))
+        Assert.Equal("要復習", Index(sDb, "SELECT MainMemo FROM MainIndex WHERE DaimonNo='" & sDaimonNo & "'"))
+    End Sub
+
     ' By a double-click on the row's header, by the row's menu, and the checked rows (トレイへ):
     ' a question already in the tray is not taken twice.
     <Fact>
