@@ -377,6 +377,12 @@ Partial Public Class frmMain
 
                 '行番号が取得できない
                 If nRow < 0 Then
+                    ' A click on a column header has sorted the rows: the current row may now hold
+                    ' another question, so the preview is shown anew.
+                    If output.Type = DataGrid.HitTestType.ColumnHeader Then
+                        pv_grdPrevDataBef = Nothing
+                        ShowCurrentPreview(dgResult, IsOtherSelectedResult(dgResult.CurrentCell.RowNumber))
+                    End If
                     Exit Sub
                 End If
 

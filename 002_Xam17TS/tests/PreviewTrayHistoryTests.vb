@@ -139,16 +139,17 @@ Public Class PreviewTrayHistoryTests
         Assert.Equal("次回の小テスト", Table(f.dgResult).Rows(Row("T001012"))("メモ"))
     End Sub
 
-    ' The result grid sorted by a click on its 年度 header (2016 first): the memo edited on its first
-    ' row is shown on that question's row.
+    ' The result grid sorted by a click on its 年度 header (2016 first): the preview shows the question
+    ' now on the current first row, and the memo edited there is shown on that question's row.
     <Fact>
     Public Sub Memo_OnTheSortedResultGrid_IsShownOnItsQuestion()
         Dim r As Drawing.Rectangle = f.dgResult.GetCellBounds(0, 4)
-        Raise(f.dgResult, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 3, r.Y - 5, 0))
-        f.dgResult.CurrentRowIndex = 0
-        Application.DoEvents()
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, r.X + 3, r.Y - 5, 0)
+        Raise(f.dgResult, "OnMouseDown", click)
+        Raise(f.dgResult, "OnMouseUp", click)
         Dim sDaimonNo As String = f.dgResult(0, 22)
         Assert.NotEqual(0, Row(sDaimonNo))
+        Assert.StartsWith(sDaimonNo & " ", f.txtPreTitle.Text)
         Raise(f.btnLockMemo, "OnClick")
         f.txtMemo.Text = "要復習"
         Using ans As New ModalAnswerer()
